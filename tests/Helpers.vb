@@ -1,0 +1,51 @@
+Imports System.IO
+
+''' <summary>Runs the suite's programs as a user does: mono Name.exe args, with MONO_IOMAP=all.</summary>
+Module Helpers
+    Public ReadOnly BinDir As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
+
+    Public Function NewTempDir() As String
+        Dim d As String = Path.Combine(Path.GetTempPath(), "suite_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(d)
+        Return d
+    End Function
+
+    ''' <summary>A temp folder holding copies of the named programs.</summary>
+    Public Function CopyPrograms(ParamArray names() As String) As String
+        Dim d As String = NewTempDir()
+        For Each n As String In names
+            File.Copy(Path.Combine(BinDir, n), Path.Combine(d, n))
+        Next
+        Return d
+    End Function
+
+    ''' <summary>Runs exe with mono and returns its exit code (-999 when it did not end in time).</summary>
+    Public Function RunProgram(ByVal exe As String, ByVal args As String, Optional ByVal timeoutMs As Integer = 30000) As Integer
+        Dim psi As New ProcessStartInfo("mono", """" & exe & """ " & args)
+        psi.UseShellExecute = False
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        psi.WorkingDirectory = Path.GetTempPath()
+        Using p As Process = Process.Start(psi)
+            If Not p.WaitForExit(timeoutMs) Then
+                p.Kill()
+                Return -999
+            End If
+            Return p.ExitCode
+        End Using
+    End Function
+
+    ''' <summary>Waits up to timeoutMs for a file to appear.</summary>
+    Public Function WaitForFile(ByVal f As String, Optional ByVal timeoutMs As Integer = 10000) As Boolean
+        Dim sw As Stopwatch = Stopwatch.StartNew()
+        Do Until File.Exists(f) OrElse sw.ElapsedMilliseconds > timeoutMs
+            Threading.Thread.Sleep(100)
+        Loop
+        Return File.Exists(f)
+    End Function
+
+    ''' <summary>A shell script that writes its name into mark.</summary>
+    Public Sub MakeScript(ByVal f As String, ByVal mark As String)
+        File.WriteAllText(f, "#!/bin/sh" & vbLf & "echo ran > '" & mark & "'" & vbLf)
+        Process.Start("chmod", "+x """ & f & """").WaitForExit()
+    End Sub
+End Module
