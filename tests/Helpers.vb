@@ -1,5 +1,8 @@
 Imports System.IO
 
+' The programs keep their state in module globals, so the tests run one at a time.
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>Runs the suite's programs as a user does: mono Name.exe args, with MONO_IOMAP=all.</summary>
 Module Helpers
     Public ReadOnly BinDir As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)

@@ -472,7 +472,7 @@ Module ModOsirase
 
     Public G_TitleAll As String = ""
 
-    Private Const C_LAUNCHER_PROCESS As String = "Launcher.exe"
+    Private Const C_LAUNCHER_PROCESS As String = "LAUNCHER.exe"
     Sub DoLauncher()
         ModProcess.DoExecProc4(C_LAUNCHER_PROCESS)
     End Sub
