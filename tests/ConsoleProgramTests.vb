@@ -47,10 +47,7 @@ Public Class HttpGetTests
     Public Sub DownloadsIntoItsOwnFolder()
         Dim www As String = NewTempDir()
         File.WriteAllText(Path.Combine(www, "news.txt"), "[SYSTEM]" & vbCrLf & "MYTITLE=NEWSCOMMERCE" & vbCrLf)
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
+        Dim port As Integer = FreePort()
         Dim psi As New ProcessStartInfo("python3", "-m http.server " & port & " --bind 127.0.0.1")
         psi.WorkingDirectory = www
         psi.UseShellExecute = False

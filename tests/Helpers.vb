@@ -13,13 +13,20 @@ Module Helpers
         Return d
     End Function
 
-    ''' <summary>A temp folder holding copies of the named programs.</summary>
+    ''' <summary>A temp folder holding copies of the named programs and the libraries they load.</summary>
     Public Function CopyPrograms(ParamArray names() As String) As String
         Dim d As String = NewTempDir()
-        For Each n As String In names
+        For Each n As String In names.Concat(Directory.GetFiles(BinDir, "System.*.dll").Select(AddressOf Path.GetFileName))
             File.Copy(Path.Combine(BinDir, n), Path.Combine(d, n))
         Next
         Return d
+    End Function
+
+    Public Function FreePort() As Integer
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        FreePort = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
     End Function
 
     ''' <summary>Runs exe with mono and returns its exit code (-999 when it did not end in time).</summary>

@@ -171,15 +171,17 @@ Module ModMAIL
         '宛先メールアドレス
         'sSendToからメールアドレスを取り出す
         sSendTo = sSendTo.Trim()
-        Dim asTo As New System.Net.Mail.MailAddress(sSendTo)
-        Dim headerToAdr As String = asTo.Address
-
-        cRes = KspStreamWriteAndRead(stm, "RCPT TO:<" & headerToAdr & ">" & vbCrLf, sCSet)
-        If Not cRes.StartsWith("2") Then
-            '成功時:250
-            '失敗時:カレントのまま
-            Throw New Exception("エラー:" & cRes)
-        End If
+        '(宛先は","区切りで複数可。1件ずつRCPT TOを送る)
+        Dim asTos As New System.Net.Mail.MailAddressCollection()
+        asTos.Add(sSendTo)
+        For Each asTo As System.Net.Mail.MailAddress In asTos
+            cRes = KspStreamWriteAndRead(stm, "RCPT TO:<" & asTo.Address & ">" & vbCrLf, sCSet)
+            If Not cRes.StartsWith("2") Then
+                '成功時:250
+                '失敗時:カレントのまま
+                Throw New Exception("エラー:" & cRes)
+            End If
+        Next
 
         'DATAコマンドを開始(「.\r\n」で終了)
         cRes = KspStreamWriteAndRead(stm, "DATA" & vbCrLf, sCSet)
@@ -198,11 +200,8 @@ Module ModMAIL
                      "<" & headerFrAdr & ">" & vbCrLf
 
         'sSendToから表示名を取り出す
-        Dim asToDispName As New System.Net.Mail.MailAddress(sSendTo)
-        Dim headerToName As String = asToDispName.DisplayName
-
-        req = req & "To: " & KspEnc_Base64_2(headerToName, sCSet) & _
-                     "<" & headerToAdr & ">" & vbCrLf
+        req = req & "To: " & String.Join(", ", asTos.Select(Function(a) KspEnc_Base64_2(a.DisplayName, sCSet) & _
+                     "<" & a.Address & ">")) & vbCrLf
         req = req & "Subject: " & KspEnc_Base64_2(strSubj, sCSet) & vbCrLf
 
 
@@ -332,15 +331,17 @@ Module ModMAIL
         '宛先メールアドレス
         'sSendToからメールアドレスを取り出す
         sSendTo = sSendTo.Trim()
-        Dim asTo As New System.Net.Mail.MailAddress(sSendTo)
-        Dim headerToAdr As String = asTo.Address
-
-        cRes = KspStreamWriteAndRead(stm, "RCPT TO:<" & headerToAdr & ">" & vbCrLf, sCSet)
-        If Not cRes.StartsWith("2") Then
-            '成功時:250
-            '失敗時:カレントのまま
-            Throw New Exception("エラー:" & cRes)
-        End If
+        '(宛先は","区切りで複数可。1件ずつRCPT TOを送る)
+        Dim asTos As New System.Net.Mail.MailAddressCollection()
+        asTos.Add(sSendTo)
+        For Each asTo As System.Net.Mail.MailAddress In asTos
+            cRes = KspStreamWriteAndRead(stm, "RCPT TO:<" & asTo.Address & ">" & vbCrLf, sCSet)
+            If Not cRes.StartsWith("2") Then
+                '成功時:250
+                '失敗時:カレントのまま
+                Throw New Exception("エラー:" & cRes)
+            End If
+        Next
 
         'DATAコマンドを開始(「.\r\n」で終了)
         cRes = KspStreamWriteAndRead(stm, "DATA" & vbCrLf, sCSet)
@@ -359,11 +360,8 @@ Module ModMAIL
                      "<" & headerFrAdr & ">" & vbCrLf
 
         'sSendToから表示名を取り出す
-        Dim asToDispName As New System.Net.Mail.MailAddress(sSendTo)
-        Dim headerToName As String = asToDispName.DisplayName
-
-        req = req & "To: " & KspEnc_Base64_2(headerToName, sCSet) & _
-                     "<" & headerToAdr & ">" & vbCrLf
+        req = req & "To: " & String.Join(", ", asTos.Select(Function(a) KspEnc_Base64_2(a.DisplayName, sCSet) & _
+                     "<" & a.Address & ">")) & vbCrLf
         req = req & "Subject: " & KspEnc_Base64_2(strSubj, sCSet) & vbCrLf
 
 
@@ -492,15 +490,17 @@ Module ModMAIL
         '宛先メールアドレス
         'sSendToからメールアドレスを取り出す
         sSendTo = sSendTo.Trim()
-        Dim asTo As New System.Net.Mail.MailAddress(sSendTo)
-        Dim headerToAdr As String = asTo.Address
-
-        cRes = KspStreamWriteAndRead(stm, "RCPT TO:<" & headerToAdr & ">" & vbCrLf, sCSet)
-        If Not cRes.StartsWith("2") Then
-            '成功時:250
-            '失敗時:カレントのまま
-            Throw New Exception("エラー:" & cRes)
-        End If
+        '(宛先は","区切りで複数可。1件ずつRCPT TOを送る)
+        Dim asTos As New System.Net.Mail.MailAddressCollection()
+        asTos.Add(sSendTo)
+        For Each asTo As System.Net.Mail.MailAddress In asTos
+            cRes = KspStreamWriteAndRead(stm, "RCPT TO:<" & asTo.Address & ">" & vbCrLf, sCSet)
+            If Not cRes.StartsWith("2") Then
+                '成功時:250
+                '失敗時:カレントのまま
+                Throw New Exception("エラー:" & cRes)
+            End If
+        Next
 
         'DATAコマンドを開始(「.\r\n」で終了)
         cRes = KspStreamWriteAndRead(stm, "DATA" & vbCrLf, sCSet)
@@ -519,11 +519,8 @@ Module ModMAIL
                      "<" & headerFrAdr & ">" & vbCrLf
 
         'sSendToから表示名を取り出す
-        Dim asToDispName As New System.Net.Mail.MailAddress(sSendTo)
-        Dim headerToName As String = asToDispName.DisplayName
-
-        req = req & "To: " & KspEnc_Base64_2(headerToName, sCSet) & _
-                     "<" & headerToAdr & ">" & vbCrLf
+        req = req & "To: " & String.Join(", ", asTos.Select(Function(a) KspEnc_Base64_2(a.DisplayName, sCSet) & _
+                     "<" & a.Address & ">")) & vbCrLf
         req = req & "Subject: " & KspEnc_Base64_2(strSubj, sCSet) & vbCrLf
 
 
@@ -569,6 +566,7 @@ Module ModMAIL
             c_mail.SmtpSend(Loc_SendFrSMTP, Loc_SendFrSMTPPORT, "", "", Loc_FromMailAdr, Loc_SendTo, strSubj, strBody, Loc_ClipFile)
         Catch ex As Exception
             G_MailProcErrMsg = ex.Message
+            KSPWrite_Logging(G_MyLOGLevelAlways, 2, "DoSendMail4 Err:" & ex.Message)
             iRc = -1
         End Try
 
@@ -626,6 +624,12 @@ Module ModMAIL
         res = ""
         resBytes = New Byte(&HFFFFF) {}
         reslen = stm.Read(resBytes, 0, resBytes.Length)
+        '複数行の応答("250-...")は最終行まで受信する
+        Dim n As Integer = reslen
+        Do While n > 0 AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(System.Text.Encoding.ASCII.GetString(resBytes, 0, reslen), "(^|\n)(?!\d{3}-)[^\n]*\n$")
+            n = stm.Read(resBytes, reslen, resBytes.Length - reslen)
+            reslen = reslen + n
+        Loop
 
         '受信したデータを文字列に変換
         resSize = reslen
