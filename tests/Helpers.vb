@@ -53,6 +53,11 @@ Module Helpers
         Return File.Exists(f)
     End Function
 
+    ''' <summary>Raises the button's Click as a click of the user does.</summary>
+    Public Sub ClickButton(ByVal b As Windows.Forms.Button)
+        GetType(Windows.Forms.Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {EventArgs.Empty})
+    End Sub
+
     ''' <summary>A shell script that writes its name into mark.</summary>
     Public Sub MakeScript(ByVal f As String, ByVal mark As String)
         File.WriteAllText(f, "#!/bin/sh" & vbLf & "echo ran > '" & mark & "'" & vbLf)

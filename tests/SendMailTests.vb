@@ -152,8 +152,4 @@ Public Class SendMailTests
         Assert.Contains("DoSendMail" & mode & " Err:" & ModMAIL.G_MailProcErrMsg, File.ReadAllText(log))
         Assert.Empty(Servers.Received())
     End Sub
-
-    Private Shared Sub ClickButton(ByVal b As Windows.Forms.Button)
-        GetType(Windows.Forms.Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {EventArgs.Empty})
-    End Sub
 End Class

@@ -176,7 +176,7 @@ Public Class FrmAutoReadSet
 
         Dim cRetChrInt As Char
 
-        cRetChrInt = fncCheckChrInt(e.KeyChar)
+        cRetChrInt = ModTools.fncCheckChrInt(e.KeyChar)
 
         ' fncCheckChrInt returns ChrW(0) for a rejected character. Setting Handled drops that
         ' keystroke.

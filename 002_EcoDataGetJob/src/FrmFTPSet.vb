@@ -194,7 +194,7 @@ Public Class FrmFTPSet
 
         '全角文字をチェック　全角の場合、keypress event の Handledプロパティが Trueになる
         Dim WRK_KeyChar As Char
-        WRK_KeyChar = fncCheckChrHankaku(e.KeyChar)
+        WRK_KeyChar = ModTools.fncCheckChrHankaku(e.KeyChar)
 
         If WRK_KeyChar = Chr(0) Then
             e.Handled = True

@@ -67,6 +67,25 @@ Module ModDemandWatch
 
     Public Const GC_NumKOKIMax As Integer = 89
 
+    ' CONTROL.INI: pages 1..10 (JUNJOCTL, KUUCHOUKICTL), months 1..12 (ALARMCTL, ALARMCTLPERCENT),
+    ' channels 1..GC_NumKOKIMax (KISETUTAI, KISETUBETUJIKANTAI, KISETUBETUCTL, KOKISET)
+    Public G_JUNJOCTL(10) As String
+    Public G_KUUCHOUKICTL(10) As String
+    Public G_KEIHOUCTL(12) As String
+    Public G_KEIHOUCTLPERCENT(12) As String
+    Public G_KISETUTAI(GC_NumKOKIMax) As String
+    Public G_KISETUJIKANTAI(GC_NumKOKIMax) As String
+    Public G_KISETUBETUCTL(GC_NumKOKIMax) As String
+    Public G_KOKISet(GC_NumKOKIMax) As String
+    ' ALARMOPTION.INI: alarm levels (kW) and their minutes
+    Public G_CHUUIKW As Double = 0
+    Public G_KEIKAIKW As Double = 0
+    Public G_GENKAIKW As Double = 0
+    Public G_CHUUIEXEMM As Integer = 0
+    Public G_KEIKAIEXEMM As Integer = 0
+    Public G_GENKAISTOPMM As Integer = 0
+    Public G_KEIHOUENDMM As Integer = 0
+
 
     Public Sub DoInitDemandWath()
         Call DoReadMailBaseInf()

@@ -169,7 +169,7 @@ Module ModIni
         '   パス＠\を最後のパスの区切り文字まで取得
         '*******************************************
         For MyCnt = MyLen To 1 Step -1
-            If (MyStr.Substring(MyCnt - 1, 1) = "\") Then
+            If (MyStr.Substring(MyCnt - 1, 1) = "\" Or MyStr.Substring(MyCnt - 1, 1) = "/") Then
                 Return MyStr.Substring(0, MyCnt)
             End If
         Next MyCnt
@@ -185,9 +185,8 @@ Module ModIni
 
         strRet = Space(1024)
         strDef = "  "
-        ' This is the ANSI entry point, so text goes through the system code page. Values longer
-        ' than 1023 characters are cut by the API.
-        iRetLen = GetPrivateProfileString(pstrSection, pstrKey, strDef, strRet, 1024, pstrInifile)
+        strRet = KSPDoGetIniString(pstrSection, pstrKey, strDef, pstrInifile)
+        iRetLen = strRet.Length
         ' A return of 0 gives "". Otherwise the value is cut at the first null when that null lies
         ' after index 0 and before the reported length.
         If iRetLen < 1 Then
@@ -204,8 +203,8 @@ Module ModIni
     Public Function fncSetSetting(ByVal pstrInifile As String, ByVal pstrSection As String, ByVal pstrKey As String, ByVal pstrData As String) As Integer
         Dim iRet As Integer
 
-        ' The API returns nonzero on success and zero on failure.
-        iRet = WritePrivateProfileString(pstrSection, pstrKey, pstrData, pstrInifile)
+        Call KSPDoSetIniString(pstrSection, pstrKey, pstrData, pstrInifile)
+        iRet = 1
         fncSetSetting = iRet
 
     End Function

@@ -167,7 +167,7 @@ Module ModLicense
         End If
 
         ' Only adapter index 0 is compared here, unlike DoLicenseCheck, which scans every entry in
-        ' KSD_MACADRESS.
+        ' JALDETRO_MACADRESS.
         sMACWK = KSP_MACADR.KSPDoRetSelectedMACADR(0)
 
         sItemNameKOPIE = sMACWK & "ITEM" & intOptionNo.ToString("00")
@@ -246,7 +246,7 @@ Module ModLicense
         Return -1
     End Function
     ''' <summary>
-    ''' Needs DoLicenceInit and a filled 1-based KSD_MACADRESS table (count in KSD_MACADRESS_Cnt)
+    ''' Needs DoLicenceInit and a filled 1-based JALDETRO_MACADRESS table (count in JALDETRO_MACADRESS_Cnt)
     ''' first. Returns 0 when the app is licensed and -1 otherwise.
     ''' </summary>
     Public Function DoLicenseCheck(ByVal intAppliLicenseNo As Integer) As Integer
@@ -259,11 +259,11 @@ Module ModLicense
             If G_LicensedMAC.Length < 1 Then
                 Return errcode
             End If
-            If KSD_MACADRESS_Cnt < 1 Then
+            If JALDETRO_MACADRESS_Cnt < 1 Then
                 Return errcode
             End If
-            For iCnt = 1 To KSD_MACADRESS_Cnt
-                If G_LicensedMAC = KSD_MACADRESS(iCnt) Then
+            For iCnt = 1 To JALDETRO_MACADRESS_Cnt
+                If G_LicensedMAC = JALDETRO_MACADRESS(iCnt) Then
                     G_HaveLicense = 1
                     Exit For
                 End If

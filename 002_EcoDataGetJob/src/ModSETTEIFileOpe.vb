@@ -325,6 +325,56 @@ Module ModSETTEIFileOpe
 		Call KSPDoSetIniString(Section, "MINUTO", G_TIMESPECIFIED_MINUTO.ToString(), INIFILENAME)
 
     End Sub
+    Public Sub DoReadCOMSet()
+        Dim INIFILENAME As String = G_MyPath & "\" & GC_PROTOCOL_INIFILE
+        Dim Section As String = "RS232C"
+
+        G_ConnectRS232C_Port = KSPDoGetIniString(Section, "COMPORT", G_ConnectRS232C_Port, INIFILENAME)
+        G_RS232CBaudRate = Val(KSPDoGetIniString(Section, "BAUDRATE", G_RS232CBaudRate.ToString(), INIFILENAME))
+        G_RS485BaudRate = Val(KSPDoGetIniString(Section, "RS485BAUD", G_RS485BaudRate.ToString(), INIFILENAME))
+    End Sub
+    Public Sub DoReadLANSet()
+        Dim INIFILENAME As String = G_MyPath & "\" & GC_PROTOCOL_INIFILE
+        Dim Section As String = "TCPIP"
+
+        G_SendIP = KSPDoGetIniString(Section, "IPADR", G_SendIP, INIFILENAME)
+        G_SendPortNo = Val(KSPDoGetIniString(Section, "PORTNO", G_SendPortNo.ToString(), INIFILENAME))
+    End Sub
+    Public Sub DoReadAutoDataGetSet()
+        Dim INIFILENAME As String = G_MyPath & "\" & GC_PROTOCOL_INIFILE
+        Dim Section As String = "SPECIFIEDTIME"
+
+        G_AutoCollectSelectJob = Val(KSPDoGetIniString(Section, "SELECT", G_AutoCollectSelectJob.ToString(), INIFILENAME))
+        G_AutoCollectSelectDayRange = Val(KSPDoGetIniString(Section, "SELECTDAYRANGE", G_AutoCollectSelectDayRange.ToString(), INIFILENAME))
+        G_TIMESPECIFIED_HOURFR = Val(KSPDoGetIniString(Section, "HOURFR", G_TIMESPECIFIED_HOURFR.ToString(), INIFILENAME))
+        G_TIMESPECIFIED_MINUFR = Val(KSPDoGetIniString(Section, "MINUFR", G_TIMESPECIFIED_MINUFR.ToString(), INIFILENAME))
+        G_TIMESPECIFIED_HOURTO = Val(KSPDoGetIniString(Section, "HOURTO", G_TIMESPECIFIED_HOURTO.ToString(), INIFILENAME))
+        G_TIMESPECIFIED_MINUTO = Val(KSPDoGetIniString(Section, "MINUTO", G_TIMESPECIFIED_MINUTO.ToString(), INIFILENAME))
+    End Sub
+    Public Sub DoSaveGetDataParaSet()
+        Dim INIFILENAME As String = G_MyPath & "\" & GC_PROTOCOL_INIFILE
+        Dim Section As String = "PARAM"
+
+        Call KSPDoSetIniString(Section, "RECVTIMEOUTCNT", G_Recv_TimeOut_Cnt.ToString(), INIFILENAME)
+        Call KSPDoSetIniString(Section, "RETRYCNTTOSKIP", G_RecvData_RetryCntToSkip.ToString(), INIFILENAME)
+        Call KSPDoSetIniString(Section, "RETRYSKIPMAXCNT", G_RecvData_RetrySkipMaxCnt.ToString(), INIFILENAME)
+    End Sub
+    Public Sub DoReadGetDataParaSet()
+        Dim INIFILENAME As String = G_MyPath & "\" & GC_PROTOCOL_INIFILE
+        Dim Section As String = "PARAM"
+
+        G_Recv_TimeOut_Cnt = Val(KSPDoGetIniString(Section, "RECVTIMEOUTCNT", G_Recv_TimeOut_Cnt.ToString(), INIFILENAME))
+        G_RecvData_RetryCntToSkip = Val(KSPDoGetIniString(Section, "RETRYCNTTOSKIP", G_RecvData_RetryCntToSkip.ToString(), INIFILENAME))
+        G_RecvData_RetrySkipMaxCnt = Val(KSPDoGetIniString(Section, "RETRYSKIPMAXCNT", G_RecvData_RetrySkipMaxCnt.ToString(), INIFILENAME))
+    End Sub
+    ' The data folder; an empty PARENT is the program's folder.
+    Public Sub DoReadBeLinksFolder()
+        Dim INIFILENAME As String = G_MyPath & "\" & GC_PROTOCOL_INIFILE
+        Dim Section As String = "FOLDER"
+
+        G_BeLinksFile_ParentFolder = KSPDoGetIniString(Section, "PARENT", G_MyPath, INIFILENAME)
+        G_BeLinksFileECO_ParentSubFolder = KSPDoGetIniString(Section, "ECOSUB", G_BeLinksFileECO_ParentSubFolder, INIFILENAME)
+    End Sub
     Public Sub DoSaveMailSendToInf()
         Dim INIFILENAME As String
         Dim Section As String

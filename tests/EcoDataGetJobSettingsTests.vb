@@ -1,0 +1,109 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports Xunit
+Imports EcoDataGetJob
+
+Public Class EcoSettingsFormTests
+    Public Sub New()
+        ModMain.G_MyPath = NewTempDir()
+    End Sub
+
+    Private Shared Sub SaveWith(Of T As {Windows.Forms.Form, New})(ByVal fill As Action(Of T), ByVal okButton As Func(Of T, Windows.Forms.Button))
+        Using f As New T()
+            f.Show()
+            fill(f)
+            ClickButton(okButton(f))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProtocolFormsSaveWhatTheReadersReadBack()
+        SaveWith(Of FrmCommSelect)(Sub(f) f.rdoCOM.Checked = True, Function(f) f.btnOK)
+        SaveWith(Of FrmLANSet)(Sub(f)
+                                   f.txtIP.Text = "127.0.0.1"
+                                   f.txtPortNo.Text = "15001"
+                               End Sub, Function(f) f.btnOK)
+        SaveWith(Of FrmCOMMPORTSet)(Sub(f)
+                                        f.cmbPort.SelectedItem = "COM3"
+                                        f.cmbBaudRate.SelectedItem = "19200"
+                                        f.cmbRS485BaudRate.SelectedItem = "4800"
+                                    End Sub, Function(f) f.btnOK)
+        SaveWith(Of FrmGetDataParaSet)(Sub(f)
+                                           f.txtTimeOut.Text = "5"
+                                           f.txtRetryCntToSkip.Text = "2"
+                                           f.txtRetrySkipMaxCnt.Text = "7"
+                                       End Sub, Function(f) f.btnOK)
+        ModBeLinksProtocol.G_TCP = True
+        ModBeLinksProtocol.G_SendIP = ""
+        ModBeLinksProtocol.G_SendPortNo = 0
+        ModBeLinksProtocol.G_ConnectRS232C_Port = ""
+        ModBeLinksProtocol.G_Recv_TimeOut_Cnt = 0
+        File.AppendAllText(Path.Combine(ModMain.G_MyPath, "PROTOCOL.INI"), "[SPECIFIEDTIME]" & vbCrLf & "SELECT=2" & vbCrLf & "SELECTDAYRANGE=3" & vbCrLf &
+                           "HOURFR=8" & vbCrLf & "MINUTO=45" & vbCrLf & "[FOLDER]" & vbCrLf & "PARENT=/data" & vbCrLf)
+        ModBeLinksProtocol.DoInitBeLinksProtocol()
+        Assert.False(ModBeLinksProtocol.G_TCP)
+        Assert.Equal("127.0.0.1:15001", ModBeLinksProtocol.G_SendIP & ":" & ModBeLinksProtocol.G_SendPortNo)
+        Assert.Equal("COM3 19200 4800", ModBeLinksProtocol.G_ConnectRS232C_Port & " " & ModBeLinksProtocol.G_RS232CBaudRate & " " & ModBeLinksProtocol.G_RS485BaudRate)
+        Assert.Equal("50 2 7", ModBeLinksProtocol.G_Recv_TimeOut_Cnt & " " & ModBeLinksProtocol.G_RecvData_RetryCntToSkip & " " & ModBeLinksProtocol.G_RecvData_RetrySkipMaxCnt)
+        Assert.Equal("2 3 8 45", ModBeLinksProtocol.G_AutoCollectSelectJob & " " & ModBeLinksProtocol.G_AutoCollectSelectDayRange & " " &
+                     ModBeLinksProtocol.G_TIMESPECIFIED_HOURFR & " " & ModBeLinksProtocol.G_TIMESPECIFIED_MINUTO)
+        Assert.Equal("/data", ModBeLinksProtocol.G_BeLinksFile_ParentFolder)
+    End Sub
+
+    <Fact>
+    Public Sub ChannelFormSavesThePresentChannels()
+        ModDemandWatch.G_NumKOKI = 4
+        SaveWith(Of FrmCHSet)(Sub(f)
+                                  For i As Integer = 0 To 3
+                                      f.lstCH.SetItemChecked(i, i <> 1)
+                                  Next
+                              End Sub, Function(f) f.btnOK)
+        ModDemandWatch.G_KOKI_ExistFlag(2) = 1
+        ModSETTEIFileOpe.DoReadKOKIExistFlag()
+        Assert.Equal({1, 0, 1, 1}, ModDemandWatch.G_KOKI_ExistFlag.Skip(1).Take(4))
+    End Sub
+
+    <Fact>
+    Public Sub ScheduleFormSavesAndTheReaderReadsBack()
+        ModScheduleJob.DoReadScheduleJobInf()
+        Using f As New FrmSetScheduleJob()
+            f.Show()
+            f.cmbNo.SelectedIndex = 2
+            f.txtDateY.Text = "*"
+            f.txtDateM.Text = "12"
+            f.txtDateD.Text = "24"
+            f.txtTimeH.Text = "*"
+            f.txtTimeM.Text = "30"
+            f.cmbJob.Text = "REBOOT"
+            ClickButton(f.btnSET)
+        End Using
+        ModScheduleJob.G_ScheduleJob(3).DoClear()
+        ModScheduleJob.DoReadScheduleJobInf()
+        With ModScheduleJob.G_ScheduleJob(3)
+            Assert.Equal("3 -1 12 24 -1 30 REBOOT", String.Join(" ", .intNo, .intYYYY, .intMM, .intDD, .intHour, .intMinute, .strJob))
+            Assert.Equal("*/12/24 *:30", ModScheduleJob.DoMakeScheduleDate4Disp(.intYYYY, .intMM, .intDD) & " " & ModScheduleJob.DoMakeScheduleTime4Disp(.intHour, .intMinute))
+        End With
+        Assert.Equal("", ModScheduleJob.G_ScheduleJob(1).strJob)
+    End Sub
+End Class
+
+Public Class WakeOnLanTests
+    <Fact>
+    Public Sub MagicPacketAndShutdownCommandReachTheHost()
+        Using wol As New UdpClient(New IPEndPoint(IPAddress.Loopback, 9)), cmd As New UdpClient(New IPEndPoint(IPAddress.Loopback, 50001))
+            wol.Client.ReceiveTimeout = 5000
+            cmd.Client.ReceiveTimeout = 5000
+            KSPWOLvb.KSPWOLSendMagicPacket("127.0.0.1", "00-1A-2b-3C-4D-5E")
+            KSPWOLvb.KSPWOLShutdownPC("127.0.0.1")
+            Dim ep As IPEndPoint = Nothing
+            Dim packet As Byte() = wol.Receive(ep)
+            Assert.Equal(102, packet.Length)
+            Assert.All(packet.Take(6), Sub(b) Assert.Equal(CByte(&HFF), b))
+            For i As Integer = 0 To 15
+                Assert.Equal(New Byte() {&H0, &H1A, &H2B, &H3C, &H4D, &H5E}, packet.Skip(6 + i * 6).Take(6))
+            Next
+            Assert.Matches("^\d{4}#####0099#####$", Text.Encoding.UTF8.GetString(cmd.Receive(ep)))
+        End Using
+    End Sub
+End Class
