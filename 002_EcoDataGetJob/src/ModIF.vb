@@ -44,6 +44,9 @@ Module ModIF
 
     Public G_IF_SUBFORMRESULT As Integer = 0     'result of subform interface
 
+    ''' <summary>EcoSurveiDataRead's read dialogs write their run's result here ([RESULT] RESULT, 0 = every requested day read).</summary>
+    Public Const GC_AUTOECOREAD_RESULT_INIFILE As String = "AUTOECOREAD.INI"
+
     Public G_IF_RIREKIJobNo As Integer = 0                 'Current RIREKI job No. can check with MODULE DEMANDREAD
     ''' <summary>
     ''' Despite the GC_ prefix these are fields, not constants, so they can be reassigned. They hold

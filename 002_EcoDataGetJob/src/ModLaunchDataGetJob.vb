@@ -113,8 +113,7 @@ Module ModLaunchDataGetJob
         DoLauncherJob_MakeArgs = strArgs
 
     End Function
-    ''' <summary>EcoSurveiDataRead's auto read writes its result here: [RESULT] RESULT, 0 = every day read.</summary>
-    Public Const GC_AUTOECOREAD_RESULT_INIFILE As String = "AUTOECOREAD.INI"
+    ''' <summary>The result of EcoSurveiDataRead's last auto read, 0 = every day read.</summary>
     Public Function DoAutoEcoRead_ReadResult() As Integer
         Return Val(KSPDoGetIniString("RESULT", "RESULT", "-1", G_MyPath & "\" & GC_AUTOECOREAD_RESULT_INIFILE))
     End Function

@@ -283,10 +283,10 @@ Public Class FrmMain
 
         G_IF_LastDayAutoRecv = 0
 
-        ' Only auto modes 2 and 3 set silent mode 0 and last-month receive 1. Mode 1 and manual
-        ' clicks get 1 and 0.
+        ' The demand auto modes 1 and 3 set silent mode 0 and last-month receive 1. Manual clicks
+        ' get 1 and 0.
         Select Case Loc_AutoMode
-            Case 2, 3
+            Case 1, 3
                 G_IF_SILENTMODE = 0
                 G_IF_LastMonthAutoRecv = 1
             Case Else
@@ -987,7 +987,7 @@ Public Class FrmMain
         Return 1
     End Function
 
-    Private Sub SerialPort1_DataReceived(sender As Object, e As System.IO.Ports.SerialDataReceivedEventArgs)
+    Private Sub SerialPort1_DataReceived(sender As Object, e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
         Dim bufLen As Integer = SerialPort1.BytesToRead
         Dim buf(bufLen - 1) As Byte
         SerialPort1.Read(buf, 0, bufLen)
@@ -1318,12 +1318,20 @@ Public Class FrmMain
             Exit Sub
         End If
 
+        If ListBox1.Items.Count >= DispLogMax Then
+            ListBox1.Items.RemoveAt(0)
+        End If
+        ListBox1.Items.Add(sMsg)
+        ListBox1.TopIndex = ListBox1.Items.Count - 1
+
     End Sub
 
     Public Sub DoDispText2(sMsg As String)
         If G_CommScreenView = 0 Then
             Exit Sub
         End If
+
+        DoDispText(sMsg)
 
     End Sub
 
