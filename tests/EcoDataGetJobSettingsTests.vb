@@ -107,3 +107,26 @@ Public Class WakeOnLanTests
         End Using
     End Sub
 End Class
+
+Public Class AutoCollectionTests
+    <Fact>
+    Public Sub LauncherJobStartsTheCollectorUntilItReportsZero()
+        Dim d As String = NewTempDir()
+        ModMain.G_MyPath = d
+        ' A collector that logs its arguments and reports 1 on its first run, 0 after.
+        File.WriteAllText(Path.Combine(d, "collector.sh"), "#!/bin/sh" & vbLf & "cd '" & d & "'" & vbLf & "echo ""$@"" >> args.txt" & vbLf &
+                          "printf '[RESULT]\r\nRESULT=%s\r\n' $(( $(wc -l < args.txt) > 1 ? 0 : 1 )) > AUTOECOREAD.INI" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(d, "collector.sh") & """").WaitForExit()
+        ModLaunchDataGetJob.G_LaunchAutoDataGetExe = "collector.sh"
+        ModBeLinksProtocol.G_AutoCollectSelectJob = 3
+        ModBeLinksProtocol.G_AutoCollectSelectDayRange = 2
+        ModLaunchDataGetJob.DoInitLaunchAutoDataGet()
+        For i As Integer = 1 To 6
+            ModLaunchDataGetJob.DoLauncherJob()
+            If ModLaunchDataGetJob.G_pROC_AutoDataGet IsNot Nothing Then ModLaunchDataGetJob.G_pROC_AutoDataGet.WaitForExit(5000)
+        Next
+        Assert.Equal({"AUTOALL 2", "AUTOALL 2"}, File.ReadAllLines(Path.Combine(d, "args.txt")))
+        Assert.Equal(1, ModLaunchDataGetJob.G_AutoDataGet_CompleteFlag)
+        ModLaunchDataGetJob.G_LaunchAutoDataGetExe = "EcoSurveiDataRead.exe"
+    End Sub
+End Class

@@ -6,7 +6,8 @@ Option Explicit On
 ''' device through FrmMain's request queue, the retry/skip rule, the data files and the result.
 ''' </summary>
 Module ModDataRead
-    Private Loc_RunResult As Integer = 0
+    ''' <summary>The result of this run so far (0 while every read succeeded).</summary>
+    Public G_ReadRunResult As Integer = 0
 
     ''' <summary>
     ''' LastDay: yesterday; LastMonth: every day of last month; LastMonthUntilDay: the 1st of last
@@ -98,9 +99,9 @@ Module ModDataRead
     ''' result non-zero. -1 marks a read under way.
     ''' </summary>
     Public Sub DoWriteReadResult(ByVal iResult As Integer)
-        If iResult <> -1 And Loc_RunResult = 0 Then
-            Loc_RunResult = iResult
+        If iResult <> -1 And G_ReadRunResult = 0 Then
+            G_ReadRunResult = iResult
         End If
-        KSPDoSetIniString("RESULT", "RESULT", If(iResult = -1, iResult, Loc_RunResult).ToString, G_MyPath & "\" & GC_AUTOECOREAD_RESULT_INIFILE)
+        KSPDoSetIniString("RESULT", "RESULT", If(iResult = -1, iResult, G_ReadRunResult).ToString, G_MyPath & "\" & GC_AUTOECOREAD_RESULT_INIFILE)
     End Sub
 End Module
