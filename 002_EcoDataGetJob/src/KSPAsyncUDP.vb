@@ -23,10 +23,11 @@ Module KSPAsyncUDP
     ''' </summary>
     Dim Loc_UDPSeqNoFormer As Integer = -1
     Dim Loc_UDPSeqNoFormer2 As Integer = -1
-    Public KSD_UDPSendIP As String = "127.0.0.1"
-    Dim KSD_UDPBroadcastSendIP As String = "255.255.255.255"
-    Public KSD_UDPSendPort As Integer = 50001
-    Public KSD_UDPRecvPort As Integer = 50001
+    ' The peer, broadcast address and ports come from UDP.INI [UDP] beside the exe.
+    Public KSD_UDPSendIP As String = KSPDoGetIniString("UDP", "SENDIP", "127.0.0.1", KSPMyAppDir() & "\" & GC_UDPSENDINI)
+    Dim KSD_UDPBroadcastSendIP As String = KSPDoGetIniString("UDP", "BROADCASTIP", "255.255.255.255", KSPMyAppDir() & "\" & GC_UDPSENDINI)
+    Public KSD_UDPSendPort As Integer = Val(KSPDoGetIniString("UDP", "SENDPORT", "50001", KSPMyAppDir() & "\" & GC_UDPSENDINI))
+    Public KSD_UDPRecvPort As Integer = Val(KSPDoGetIniString("UDP", "RECVPORT", "50001", KSPMyAppDir() & "\" & GC_UDPSENDINI))
     Dim udpClient As UdpClient = Nothing
     Dim udpClientRecv As UdpClient = Nothing
     Dim Loc_UDPSent As String = ""
@@ -41,6 +42,7 @@ Module KSPAsyncUDP
         If udpClientRecv IsNot Nothing Then
             Exit Sub
         End If
+        Loc_FormContext = Threading.SynchronizationContext.Current
         localEP = New IPEndPoint(IPAddress.Any, KSD_UDPRecvPort)
         udpClientRecv = New UdpClient(localEP)
         udpClientRecv.BeginReceive(New AsyncCallback(AddressOf KSPUDP_RecvCallback), udpClientRecv)
@@ -74,6 +76,7 @@ Module KSPAsyncUDP
                     ' Loc_UDPSent holds the last text sent, so this comparison detects an echo of
                     ' this program's own broadcast on the shared port.
                     If loc_UDPRecv <> Loc_UDPSent Then
+                        DoOnFormThread(AddressOf DoJobMenu_ByRemoteUDP, loc_UDPRecv)
                     End If
                 End If
             End If
@@ -86,6 +89,7 @@ Module KSPAsyncUDP
                 If loc_recvseqno2 > 0 AndAlso Loc_UDPSeqNoFormer2 <> loc_recvseqno2 Then
                     Loc_UDPSeqNoFormer2 = loc_recvseqno2
                     If loc_UDPRecv <> Loc_UDPSent Then
+                        DoOnFormThread(AddressOf DoJobMenu_ByRemoteUDP2, loc_UDPRecv)
                     End If
                 End If
             End If
@@ -95,6 +99,16 @@ Module KSPAsyncUDP
         ' a malformed message does not stop listening.
         u.BeginReceive(New AsyncCallback(AddressOf KSPUDP_RecvCallback), u)
 
+    End Sub
+    ' The remote jobs show message boxes and forms, so they run on the thread that started
+    ' receiving (the form's), not on the socket's.
+    Dim Loc_FormContext As Threading.SynchronizationContext = Nothing
+    Private Sub DoOnFormThread(ByVal job As Action(Of String), ByVal sMsg As String)
+        If Loc_FormContext Is Nothing Then
+            job(sMsg)
+        Else
+            Loc_FormContext.Post(Sub(o) job(CStr(o)), sMsg)
+        End If
     End Sub
     '-------------------------------------------------
     ' NAME    :KSPUDP_SendAsync

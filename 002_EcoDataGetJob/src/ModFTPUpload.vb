@@ -50,6 +50,7 @@ Module ModFTPUpload
         G_FTP_AutoHour = Val(KSPDoGetIniString(sSect, "AUTOHOUR", G_FTP_AutoHour.ToString, sFullPath))
         G_FTP_AutoMinu = Val(KSPDoGetIniString(sSect, "AUTOMINUTE", G_FTP_AutoMinu.ToString, sFullPath))
         G_FTP_AutoDoneDate = KSPDoGetIniString(sSect, "AUTODONEDATE", G_FTP_AutoDoneDate, sFullPath)
+        G_WinSCPExe = KSPDoGetIniString(sSect, "WINSCPEXE", G_WinSCPExe, sFullPath)
     End Sub
     Public Sub DoSaveFTPAutoDoneDate()
         Dim sFullPath As String

@@ -50,7 +50,7 @@ Module ModLaunchDataGetJob
                         Dim strPath As String
                         Dim strArgs As String
 
-                        strPath = G_MyPath & "\" & G_LaunchAutoDataGetExe
+                        strPath = IO.Path.Combine(G_MyPath, G_LaunchAutoDataGetExe)
                         strArgs = DoLauncherJob_MakeArgs()
                         ' If the start fails, it is logged and the reference stays Nothing, so the
                         ' next poll tries again.

@@ -34,6 +34,7 @@ Module ModOsirase
             sKey = "EVENT" & intNo.ToString("0000")
 
             KSPBAS1.KSPDoSetIniString(sSection, sKey, "", sMyFile)
+            Me.intNo = -1
         End Sub
         Function DoRetMyYear() As Integer
             Return intYYYY
@@ -77,12 +78,13 @@ Module ModOsirase
         For i = GC_EventMax To 1 Step -1
 
             If G_Event(i).intNo < 1 Or G_Event(i).intSENTFLAG < 1 Then
-                Exit For
+                Continue For
             End If
             iBai = i + 1
             If iBai <= GC_EventMax Then
                 Return iBai
             End If
+            Exit For
         Next
 
         For i = 1 To GC_EventMax
@@ -181,9 +183,7 @@ Module ModOsirase
 
             iChk = 1
 
-            With tEvent(iCount + 1)
-
-                .intNo = i
+            With tEvent(i)
 
                 .intSENTFLAG = Val(KSPBAS1.KspGetField(iChk, sValue))
                 .intYYYY = Val(KSPBAS1.KspGetField(iChk, sValue))
@@ -218,6 +218,7 @@ Module ModOsirase
                         If .strSendTo1 = "" And .strSendTo2 = "" And .strSendTo3 = "" AndAlso .strJob = "" Then
                             Continue For
                         End If
+                        .intNo = i
                         iCount += 1
                     End If
                 End If
@@ -551,7 +552,7 @@ Module ModOsirase
         Dim iSeq As Integer = KSPAsyncUDP.KSPMakeUDPSeqNo()
         Dim sCmd As String
 
-        sCmd = iSeq.ToString("0000") & "#####" & intCmdNo.ToString("00") & "#####"
+        sCmd = iSeq.ToString("0000") & "#####" & intCmdNo.ToString("0000") & "#####"
 
         For i As Integer = 1 To 5
             KSPAsyncUDP.KSPUDP_SendBroadcast(sCmd)
@@ -559,7 +560,7 @@ Module ModOsirase
 
     End Sub
 
-    '"0003#####03#####"
+    '"0003#####0003#####"
 
     Public Const GC_SHUTDOWN As String = "SHUTDOWN"
     Public Const GC_REBOOT As String = "REBOOT"

@@ -3,11 +3,12 @@ Option Explicit On
 
 ''' <summary>
 ''' Starts other programs. A relative name is taken from the program's folder; a program that
-''' cannot start is logged, never thrown.
+''' cannot start is logged, never thrown. The path is given with the system's separator, so that
+''' the program started finds its own folder.
 ''' </summary>
 Module ModProcess
     Private Function DoStartProc(ByVal sExe As String, ByVal sArgs As String, ByVal bRedirect As Boolean) As Process
-        Dim psi As New ProcessStartInfo(KSPMakeFullpath(sExe), sArgs)
+        Dim psi As New ProcessStartInfo(KSPMakeFullpath(sExe.Trim(""""c)).Replace("\"c, IO.Path.DirectorySeparatorChar), sArgs)
         psi.UseShellExecute = False
         psi.RedirectStandardOutput = bRedirect
         Try

@@ -90,6 +90,39 @@ Module ModScheduleJob
         Return If(intHour < 0, "*", intHour.ToString("00")) & ":" & intMinute.ToString("00")
     End Function
 
+    Private Loc_LastRunMinute As String = ""
+
+    ''' <summary>
+    ''' Runs, once in a minute, each job whose year, month, day and hour (-1 = any) and minute are
+    ''' dtNow's: SHUTDOWN and REBOOT through ModShutdown, anything else as a program.
+    ''' </summary>
+    Public Sub DoExecScheduleJob(ByVal dtNow As Date)
+        Dim sMinute As String = dtNow.ToString("yyyyMMddHHmm")
+        If sMinute = Loc_LastRunMinute Then
+            Exit Sub
+        End If
+        Loc_LastRunMinute = sMinute
+        For i As Integer = 1 To GC_SCHEDULEJOBMAX
+            With G_ScheduleJob(i)
+                If .intNo < 1 Or .strJob = "" Then Continue For
+                If .intYYYY >= 0 And .intYYYY <> dtNow.Year Then Continue For
+                If .intMM >= 0 And .intMM <> dtNow.Month Then Continue For
+                If .intDD >= 0 And .intDD <> dtNow.Day Then Continue For
+                If .intHour >= 0 And .intHour <> dtNow.Hour Then Continue For
+                If .intMinute <> dtNow.Minute Then Continue For
+                KSPWrite_Logging(G_MyLOGLevelNow, 1, "SCHEDULEJOB" & Format(i, "00") & ":" & .strJob)
+                Select Case .strJob.ToUpper()
+                    Case "SHUTDOWN"
+                        DoShutdownForce()
+                    Case "REBOOT"
+                        DoRebootForce()
+                    Case Else
+                        ModProcess.DoExecProc1(.strJob)
+                End Select
+            End With
+        Next
+    End Sub
+
     ''' <summary>Logs the schedule when [DEBUG] DEBUG is set.</summary>
     Public Sub DoDEBUG_ScheduleJob()
         If G_Debug = 0 Then

@@ -19,6 +19,8 @@ Partial Class frmMain
     Friend WithEvents スケジュールメニュー設定ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents txtEventSchedJob As System.Windows.Forms.TextBox
     Friend WithEvents テロップ用基本設定ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents イベント登録ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents イベント一覧ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tmrPOPUP As System.Windows.Forms.Timer
     Friend WithEvents メール送信音声ジョブ登録ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 設定内容表示ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -69,6 +71,8 @@ Partial Class frmMain
         Me.スケジュールメニュー設定ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.メール送信音声ジョブ登録ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.テロップ用基本設定ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.イベント登録ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.イベント一覧ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.基本設定ToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
         Me.基本設定ToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
         Me.LANCOM選択ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -126,7 +130,7 @@ Partial Class frmMain
         '
         '基本設定ToolStripMenuItem
         '
-        Me.基本設定ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ジョブメニュー設定ToolStripMenuItem, Me.ランチャーメニュー設定ToolStripMenuItem, Me.スケジュールメニュー設定ToolStripMenuItem, Me.メール送信音声ジョブ登録ToolStripMenuItem, Me.テロップ用基本設定ToolStripMenuItem})
+        Me.基本設定ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ジョブメニュー設定ToolStripMenuItem, Me.ランチャーメニュー設定ToolStripMenuItem, Me.スケジュールメニュー設定ToolStripMenuItem, Me.メール送信音声ジョブ登録ToolStripMenuItem, Me.イベント登録ToolStripMenuItem, Me.イベント一覧ToolStripMenuItem, Me.テロップ用基本設定ToolStripMenuItem})
         Me.基本設定ToolStripMenuItem.Name = "基本設定ToolStripMenuItem"
         Me.基本設定ToolStripMenuItem.Size = New System.Drawing.Size(152, 22)
         Me.基本設定ToolStripMenuItem.Text = "設定"
@@ -154,6 +158,18 @@ Partial Class frmMain
         Me.メール送信音声ジョブ登録ToolStripMenuItem.Name = "メール送信音声ジョブ登録ToolStripMenuItem"
         Me.メール送信音声ジョブ登録ToolStripMenuItem.Size = New System.Drawing.Size(203, 22)
         Me.メール送信音声ジョブ登録ToolStripMenuItem.Text = "メール送信/音声ジョブ登録"
+        '
+        'イベント登録ToolStripMenuItem
+        '
+        Me.イベント登録ToolStripMenuItem.Name = "イベント登録ToolStripMenuItem"
+        Me.イベント登録ToolStripMenuItem.Size = New System.Drawing.Size(203, 22)
+        Me.イベント登録ToolStripMenuItem.Text = "イベント登録"
+        '
+        'イベント一覧ToolStripMenuItem
+        '
+        Me.イベント一覧ToolStripMenuItem.Name = "イベント一覧ToolStripMenuItem"
+        Me.イベント一覧ToolStripMenuItem.Size = New System.Drawing.Size(203, 22)
+        Me.イベント一覧ToolStripMenuItem.Text = "イベント一覧"
         '
         'テロップ用基本設定ToolStripMenuItem
         '

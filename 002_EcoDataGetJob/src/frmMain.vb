@@ -256,6 +256,26 @@ Public Class frmMain
         subScheduleJobSet()
     End Sub
 
+    Private Sub イベント登録ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles イベント登録ToolStripMenuItem.Click
+        If DoLicenseCANDOFUNC(GC_LICENSE_BUNRUI9) <> 0 Then
+            Exit Sub
+        End If
+
+        Dim fsender As New frmEventSet()
+        fsender.ShowDialog()
+        fsender.Dispose()
+    End Sub
+
+    Private Sub イベント一覧ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles イベント一覧ToolStripMenuItem.Click
+        If DoLicenseCANDOFUNC(GC_LICENSE_BUNRUI9) <> 0 Then
+            Exit Sub
+        End If
+
+        Dim fsender As New frmEventList()
+        fsender.ShowDialog()
+        fsender.Dispose()
+    End Sub
+
     Private Sub テロップ用基本設定ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles テロップ用基本設定ToolStripMenuItem.Click
 
         If DoLicenseCANDOFUNC(GC_LICENSE_BUNRUI9) <> 0 Then
@@ -451,6 +471,9 @@ Public Class frmMain
 
         tmrHTTPGET.Interval = C_AUTODATAGETTIMER_Interval
         tmrHTTPGET.Enabled = True
+
+        tmrSendMail.Interval = C_AUTODATAGETTIMER_Interval
+        tmrSendMail.Enabled = True
 
         tmrPOPUP.Interval = C_AUTODATAGETTIMER_Interval
         tmrPOPUP.Enabled = True
@@ -899,6 +922,8 @@ Public Class frmMain
             txtEventSchedJob.Text = ""
             Exit Sub
         End If
+
+        DoExecScheduleJob(Now)
 
         txtEventSchedJob.Text = ""
 

@@ -21,10 +21,11 @@ Module KSPAsyncUDP
     Private Loc_UDPSeqNoFormer As Integer = -1
     Private Loc_UDPSeqNoFormer2 As Integer = -1
 
-    Public KSD_UDPSendIP As String = "127.0.0.1"
-    Private KSD_UDPBroadcastSendIP As String = "255.255.255.255"
-    Public KSD_UDPSendPort As Integer = 50001
-    Public KSD_UDPRecvPort As Integer = 50001
+    ' The peer, broadcast address and ports come from UDP.INI [UDP] beside the exe.
+    Public KSD_UDPSendIP As String = KSPDoGetIniString("UDP", "SENDIP", "127.0.0.1", KSPMyAppDir() & "\" & GC_UDPSENDINI)
+    Private KSD_UDPBroadcastSendIP As String = KSPDoGetIniString("UDP", "BROADCASTIP", "255.255.255.255", KSPMyAppDir() & "\" & GC_UDPSENDINI)
+    Public KSD_UDPSendPort As Integer = Val(KSPDoGetIniString("UDP", "SENDPORT", "50001", KSPMyAppDir() & "\" & GC_UDPSENDINI))
+    Public KSD_UDPRecvPort As Integer = Val(KSPDoGetIniString("UDP", "RECVPORT", "50001", KSPMyAppDir() & "\" & GC_UDPSENDINI))
 
     '非同期
     Private udpClient As UdpClient = Nothing
