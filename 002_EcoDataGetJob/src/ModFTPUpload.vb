@@ -111,7 +111,7 @@ Module ModFTPUpload
         End If
         ' The three /parameter values fill %1% (host), %2% (user) and %3% (password) in the
         ' script, so their order must match the open line.
-        sCommand = "/console /script=" & sScriptFullpath & Space(1) & "/parameter" & Space(1) & DoQuoteArg(sHostname) & Space(1) & DoQuoteArg(sUserID) & Space(1) & DoQuoteArg(sPass)
+        sCommand = "/console /script=" & DoQuoteArg(sScriptFullpath) & Space(1) & "/parameter" & Space(1) & DoQuoteArg(sHostname) & Space(1) & DoQuoteArg(sUserID) & Space(1) & DoQuoteArg(sPass)
         Call DoExecProc5MULTI(sCmd, sCommand)
         ' The flag is cleared only after the launch call, so the failures above keep the request
         ' pending.
