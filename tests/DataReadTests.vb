@@ -103,3 +103,62 @@ Public Class DataReadTests
         End Using
     End Sub
 End Class
+
+Public Class DataReadDialogTests
+    Private Shared Function WithMainForm(ByVal port As Integer, ByVal data As String, ByVal read As Action) As Integer
+        File.WriteAllText(Path.Combine(BinDir, "PROTOCOL.INI"), "[COMSELECT]" & vbCrLf & "COM_TCP=1" & vbCrLf & "[TCPIP]" & vbCrLf & "IPADR=127.0.0.1" & vbCrLf &
+                          "PORTNO=" & port & vbCrLf & "[FOLDER]" & vbCrLf & "PARENT=" & data & vbCrLf & "[PARAM]" & vbCrLf & "RECVTIMEOUTCNT=3" & vbCrLf &
+                          "RETRYCNTTOSKIP=1" & vbCrLf & "RETRYSKIPMAXCNT=0" & vbCrLf)
+        Try
+            Using f As New FrmMain()
+                f.Show()
+                ModDataRead.G_ReadRunResult = 0
+                read()
+                f.Close()
+            End Using
+        Finally
+            File.Delete(Path.Combine(BinDir, "PROTOCOL.INI"))
+        End Try
+        Return Val(KSPBAS1.KSPDoGetIniString("RESULT", "RESULT", "", Path.Combine(BinDir, "AUTOECOREAD.INI")))
+    End Function
+
+    <Fact>
+    Public Sub AManualDemandReadWaitsForItsButtonAndReadsToday()
+        Using device As New DeviceStandIn()
+            Dim data As String = NewTempDir()
+            Dim dm As String = Path.Combine(data, "ECO", "DM" & Now.ToString("yyyyMMdd") & ".CSV")
+            Assert.Equal(0, WithMainForm(device.Port, data, Sub()
+                                                                ' As btnDemandRead_Click sets them for a click by hand.
+                                                                ModIF.G_IF_LastDayAutoRecv = 0
+                                                                ModIF.G_IF_SILENTMODE = 1
+                                                                ModIF.G_IF_LastMonthAutoRecv = 0
+                                                                ModIF.G_IF_LastMonthUntilDayAutoRecv = 0
+                                                                Using r As New FrmDemandRead()
+                                                                    r.Show()
+                                                                    KSPBAS1.KSPSleep(1500)
+                                                                    Assert.False(File.Exists(dm))
+                                                                    ClickButton(r.btnStart)
+                                                                    Assert.True(r.Visible)
+                                                                End Using
+                                                            End Sub))
+            Dim lines As String() = File.ReadAllLines(dm)
+            Assert.Equal(48, lines.Length)
+            Assert.Equal("01," & (Now.Day * 10 + 1), lines(0))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AReadWithoutTheDeviceSkipsAndStillCloses()
+        Dim data As String = NewTempDir()
+        Dim result As Integer = WithMainForm(FreePort(), data, Sub()
+                                                                   ModIF.G_IF_SILENTMODE = 0
+                                                                   ModIF.G_IF_LastDayAutoRecv = 0
+                                                                   ModIF.G_IF_LastMonthAutoRecv = 1
+                                                                   Using r As New FrmDemandRead()
+                                                                       r.ShowDialog()
+                                                                   End Using
+                                                               End Sub)
+        Assert.Equal(-1, result)
+        Assert.False(Directory.Exists(Path.Combine(data, "ECO")) AndAlso Directory.GetFiles(Path.Combine(data, "ECO"), "DM*").Any())
+    End Sub
+End Class
