@@ -73,7 +73,7 @@ Public Class DataReadTests
         Using device As New DeviceStandIn()
             Dim data As String = NewTempDir()
             File.WriteAllText(Path.Combine(BinDir, "PROTOCOL.INI"), "[COMSELECT]" & vbCrLf & "COM_TCP=1" & vbCrLf & "[TCPIP]" & vbCrLf & "IPADR=127.0.0.1" & vbCrLf &
-                              "PORTNO=" & device.Port & vbCrLf & "[FOLDER]" & vbCrLf & "PARENT=" & data & vbCrLf)
+                              "PORTNO=" & device.Port & vbCrLf & "[FOLDER]" & vbCrLf & "PARENT=" & data & vbCrLf & "[PARAM]" & vbCrLf & "RECVTIMEOUTCNT=30" & vbCrLf)
             File.WriteAllText(Path.Combine(BinDir, "DemandWatch.ini"), "[BASEINF]" & vbCrLf & "NUMBER_AC=3" & vbCrLf & "KOKIFLAG=1,0,1" & vbCrLf)
             Directory.CreateDirectory(Path.Combine(data, "ECO"))
             File.WriteAllText(Path.Combine(data, "ECO", "ECODATA.INI"), "[Ch]" & vbCrLf & "Name01=一号機" & vbCrLf & "Name02=二号機" & vbCrLf & "Name03=三号機" & vbCrLf, Encoding.GetEncoding("shift_jis"))
@@ -105,9 +105,9 @@ Public Class DataReadTests
 End Class
 
 Public Class DataReadDialogTests
-    Private Shared Function WithMainForm(ByVal port As Integer, ByVal data As String, ByVal read As Action) As Integer
+    Private Shared Function WithMainForm(ByVal port As Integer, ByVal data As String, ByVal timeout As Integer, ByVal read As Action) As Integer
         File.WriteAllText(Path.Combine(BinDir, "PROTOCOL.INI"), "[COMSELECT]" & vbCrLf & "COM_TCP=1" & vbCrLf & "[TCPIP]" & vbCrLf & "IPADR=127.0.0.1" & vbCrLf &
-                          "PORTNO=" & port & vbCrLf & "[FOLDER]" & vbCrLf & "PARENT=" & data & vbCrLf & "[PARAM]" & vbCrLf & "RECVTIMEOUTCNT=3" & vbCrLf &
+                          "PORTNO=" & port & vbCrLf & "[FOLDER]" & vbCrLf & "PARENT=" & data & vbCrLf & "[PARAM]" & vbCrLf & "RECVTIMEOUTCNT=" & timeout & vbCrLf &
                           "RETRYCNTTOSKIP=1" & vbCrLf & "RETRYSKIPMAXCNT=0" & vbCrLf)
         Try
             Using f As New FrmMain()
@@ -127,7 +127,7 @@ Public Class DataReadDialogTests
         Using device As New DeviceStandIn()
             Dim data As String = NewTempDir()
             Dim dm As String = Path.Combine(data, "ECO", "DM" & Now.ToString("yyyyMMdd") & ".CSV")
-            Assert.Equal(0, WithMainForm(device.Port, data, Sub()
+            Assert.Equal(0, WithMainForm(device.Port, data, 30, Sub()
                                                                 ' As btnDemandRead_Click sets them for a click by hand.
                                                                 ModIF.G_IF_LastDayAutoRecv = 0
                                                                 ModIF.G_IF_SILENTMODE = 1
@@ -150,7 +150,7 @@ Public Class DataReadDialogTests
     <Fact>
     Public Sub AReadWithoutTheDeviceSkipsAndStillCloses()
         Dim data As String = NewTempDir()
-        Dim result As Integer = WithMainForm(FreePort(), data, Sub()
+        Dim result As Integer = WithMainForm(FreePort(), data, 3, Sub()
                                                                    ModIF.G_IF_SILENTMODE = 0
                                                                    ModIF.G_IF_LastDayAutoRecv = 0
                                                                    ModIF.G_IF_LastMonthAutoRecv = 1

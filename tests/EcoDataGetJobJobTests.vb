@@ -14,20 +14,10 @@ Public Class EcoJobTests
 
     Public Sub New(ByVal servers As MailServers)
         Me.Servers = servers
-        For Each f As String In Directory.GetFiles(servers.MailDir)
-            File.Delete(f)
-        Next
+        servers.Clear()
         ModMain.G_MyPath = BinDir
         servers.WriteMailInf(BinDir, 3, "pw1")
     End Sub
-
-    Private Shared Function WaitFor(ByVal cond As Func(Of Boolean), Optional ByVal ms As Integer = 15000) As Boolean
-        Dim sw As Stopwatch = Stopwatch.StartNew()
-        Do Until cond() OrElse sw.ElapsedMilliseconds > ms
-            Threading.Thread.Sleep(100)
-        Loop
-        Return cond()
-    End Function
 
     <Fact>
     Public Sub NewsIsDownloadedAndReadForTheTicker()

@@ -44,13 +44,17 @@ Module Helpers
         End Using
     End Function
 
-    ''' <summary>Waits up to timeoutMs for a file to appear.</summary>
-    Public Function WaitForFile(ByVal f As String, Optional ByVal timeoutMs As Integer = 10000) As Boolean
+    ''' <summary>Waits up to timeoutMs for cond to hold.</summary>
+    Public Function WaitFor(ByVal cond As Func(Of Boolean), Optional ByVal timeoutMs As Integer = 15000) As Boolean
         Dim sw As Stopwatch = Stopwatch.StartNew()
-        Do Until File.Exists(f) OrElse sw.ElapsedMilliseconds > timeoutMs
+        Do Until cond() OrElse sw.ElapsedMilliseconds > timeoutMs
             Threading.Thread.Sleep(100)
         Loop
-        Return File.Exists(f)
+        Return cond()
+    End Function
+
+    Public Function WaitForFile(ByVal f As String, Optional ByVal timeoutMs As Integer = 10000) As Boolean
+        Return WaitFor(Function() File.Exists(f), timeoutMs)
     End Function
 
     ''' <summary>Raises the button's Click as a click of the user does.</summary>

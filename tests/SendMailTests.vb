@@ -55,6 +55,12 @@ Public Class MailServers
             "SMTPPort=" & If(port = 0, SmtpPort, port), "POPServer=127.0.0.1", "POPPort=" & PopPort}) & vbCrLf)
     End Sub
 
+    Public Sub Clear()
+        For Each f As String In Directory.GetFiles(MailDir)
+            File.Delete(f)
+        Next
+    End Sub
+
     ''' <summary>The mails received so far, decoded by smtpd.py.</summary>
     Public Function Received() As String()
         Return Directory.GetFiles(MailDir, "*.txt").OrderBy(Function(f) f).Select(Function(f) File.ReadAllText(f)).ToArray()
@@ -73,9 +79,7 @@ Public Class SendMailTests
 
     Public Sub New(ByVal servers As MailServers)
         Me.Servers = servers
-        For Each f As String In Directory.GetFiles(servers.MailDir)
-            File.Delete(f)
-        Next
+        servers.Clear()
     End Sub
 
     <Fact>
