@@ -80,4 +80,16 @@ Public Class SendUdpCmdTests
         End Using
         Assert.Equal(Enumerable.Repeat("0001#####0000#####$$", 5).Concat(Enumerable.Repeat("0002#####0003#####$$", 5)), got)
     End Sub
+
+    <Fact>
+    Public Sub UdpIniPointsTheBroadcastAndPort()
+        Using u As New UdpClient(New IPEndPoint(IPAddress.Loopback, 50021))
+            u.Client.ReceiveTimeout = 10000
+            Dim d As String = CopyPrograms("SENDUDPCMD.exe")
+            File.WriteAllText(Path.Combine(d, "UDP.INI"), "[UDP]" & vbCrLf & "BROADCASTIP=127.0.0.1" & vbCrLf & "SENDPORT=50021" & vbCrLf)
+            Assert.Equal(0, RunProgram(Path.Combine(d, "SENDUDPCMD.exe"), "5 ALL"))
+            Dim ep As IPEndPoint = Nothing
+            Assert.Equal("0001#####0000#####$$", Text.Encoding.UTF8.GetString(u.Receive(ep)))
+        End Using
+    End Sub
 End Class
