@@ -108,8 +108,7 @@ Public Class EcoJobTests
             End Using
             Assert.True(WaitFor(Function() Servers.Received().Length > 0))
             Assert.Contains("RCPT: m1@example.com,m2@example.com" & vbLf & "TO: m1@example.com, m2@example.com" & vbLf & "SUBJECT: 音声ジョブ", Servers.Received()(0))
-            Assert.True(WaitFor(Function() File.Exists(Path.Combine(BinDir, "PLAYWAV.LOG"))))
-            Assert.StartsWith("PLAY ", File.ReadAllText(Path.Combine(BinDir, "PLAYWAV.LOG")))
+            Assert.True(WaitFor(Function() File.Exists(Path.Combine(BinDir, "PLAYWAV.LOG")) AndAlso File.ReadAllText(Path.Combine(BinDir, "PLAYWAV.LOG")).StartsWith("PLAY ")))
             Threading.Thread.Sleep(1000)
             Assert.Single(Servers.Received())
         Finally
@@ -169,8 +168,9 @@ Public Class EcoJobTests
                 ModFTPUpload.G_WinSCPExe = Path.Combine(BinDir, "winscp.exe")
                 ModFTPUpload.G_FTP_RequestFlag = 1
                 Assert.Equal(0, ModFTPUpload.DoFTPUpload_BYWinSCP("127.0.0.1:" & port, "ftpuser", "ftppass"))
-                Assert.True(WaitFor(Function() File.Exists(Path.Combine(remote, "EC20261213.CSV"))))
-                Assert.Equal("01,一号機,1,2,3", File.ReadAllText(Path.Combine(remote, "EC20261213.CSV")))
+                Dim sent As String = Path.Combine(remote, "EC20261213.CSV")
+                Assert.True(WaitFor(Function() File.Exists(sent) AndAlso New FileInfo(sent).Length = New FileInfo(Path.Combine(local, "EC20261213.CSV")).Length))
+                Assert.Equal("01,一号機,1,2,3", File.ReadAllText(sent))
             Finally
                 server.Kill()
             End Try
