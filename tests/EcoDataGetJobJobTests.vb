@@ -163,7 +163,15 @@ Public Class EcoJobTests
         psi.RedirectStandardError = True
         Using server As Process = Process.Start(psi)
             Try
-                Threading.Thread.Sleep(1500)
+                Assert.True(WaitFor(Function()
+                                        Try
+                                            Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
+                                            End Using
+                                            Return True
+                                        Catch ex As Exception
+                                            Return False
+                                        End Try
+                                    End Function))
                 ModMain.G_MyPath = d
                 ModFTPUpload.G_WinSCPExe = Path.Combine(BinDir, "winscp.exe")
                 ModFTPUpload.G_FTP_RequestFlag = 1
