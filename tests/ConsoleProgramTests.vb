@@ -48,13 +48,8 @@ Public Class HttpGetTests
         Dim www As String = NewTempDir()
         File.WriteAllText(Path.Combine(www, "news.txt"), "[SYSTEM]" & vbCrLf & "MYTITLE=NEWSCOMMERCE" & vbCrLf)
         Dim port As Integer = FreePort()
-        Dim psi As New ProcessStartInfo("python3", "-m http.server " & port & " --bind 127.0.0.1")
-        psi.WorkingDirectory = www
-        psi.UseShellExecute = False
-        psi.RedirectStandardError = True
-        Using server As Process = Process.Start(psi)
+        Using server As Process = StartPythonServer("-m http.server " & port & " --bind 127.0.0.1", port, www)
             Try
-                Threading.Thread.Sleep(1500)
                 Dim d As String = CopyPrograms("HttpGet.exe")
                 Assert.Equal(0, RunProgram(Path.Combine(d, "HttpGet.exe"), """http://127.0.0.1:" & port & "/news.txt"" ""WORK.TXT"""))
                 Assert.Equal(File.ReadAllText(Path.Combine(www, "news.txt")), File.ReadAllText(Path.Combine(d, "WORK.TXT")))

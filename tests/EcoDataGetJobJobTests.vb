@@ -25,13 +25,8 @@ Public Class EcoJobTests
         File.WriteAllText(Path.Combine(www, "news.txt"), "[SYSTEM]" & vbCrLf & "MYTITLE=NEWSCOMMERCE" & vbCrLf & "[NEWS]" & vbCrLf & "N001=今日のお知らせ" & vbCrLf,
                           Text.Encoding.GetEncoding("shift_jis"))
         Dim port As Integer = FreePort()
-        Dim psi As New ProcessStartInfo("python3", "-m http.server " & port & " --bind 127.0.0.1")
-        psi.WorkingDirectory = www
-        psi.UseShellExecute = False
-        psi.RedirectStandardError = True
-        Using server As Process = Process.Start(psi)
+        Using server As Process = StartPythonServer("-m http.server " & port & " --bind 127.0.0.1", port, www)
             Try
-                Threading.Thread.Sleep(1500)
                 ModNewsCommerce.G_NEWSCOMMERCE_URL = "http://127.0.0.1:" & port & "/news.txt"
                 ModOsirase.DoDownloadNEWSCOMMERCE()
                 Assert.Equal("今日のお知らせ", ModNewsCommerce.G_News(1))
@@ -158,20 +153,8 @@ Public Class EcoJobTests
         File.WriteAllText(Path.Combine(d, "upload.txt"), "open ftp://%2%:%3%@%1%" & vbCrLf & "cd ./" & vbCrLf & "lcd """ & local & """" & vbCrLf &
                           "synchronize remote" & vbCrLf & "close" & vbCrLf & "exit" & vbCrLf)
         Dim port As Integer = FreePort()
-        Dim psi As New ProcessStartInfo("/usr/bin/python3", "-m pyftpdlib -i 127.0.0.1 -p " & port & " -w -d """ & remote & """ -u ftpuser -P ftppass")
-        psi.UseShellExecute = False
-        psi.RedirectStandardError = True
-        Using server As Process = Process.Start(psi)
+        Using server As Process = StartPythonServer("-m pyftpdlib -i 127.0.0.1 -p " & port & " -w -d """ & remote & """ -u ftpuser -P ftppass", port)
             Try
-                Assert.True(WaitFor(Function()
-                                        Try
-                                            Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
-                                            End Using
-                                            Return True
-                                        Catch ex As Exception
-                                            Return False
-                                        End Try
-                                    End Function))
                 ModMain.G_MyPath = d
                 ModFTPUpload.G_WinSCPExe = Path.Combine(BinDir, "winscp.exe")
                 ModFTPUpload.G_FTP_RequestFlag = 1

@@ -29,6 +29,24 @@ Module Helpers
         l.Stop()
     End Function
 
+    ''' <summary>Starts Debian's python3 with args in dir and waits until it listens on port.</summary>
+    Public Function StartPythonServer(ByVal args As String, ByVal port As Integer, Optional ByVal dir As String = Nothing) As Process
+        Dim psi As New ProcessStartInfo("/usr/bin/python3", args)
+        If dir IsNot Nothing Then psi.WorkingDirectory = dir
+        psi.UseShellExecute = False
+        psi.RedirectStandardError = True
+        StartPythonServer = Process.Start(psi)
+        WaitFor(Function()
+                    Try
+                        Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
+                        End Using
+                        Return True
+                    Catch ex As Exception
+                        Return False
+                    End Try
+                End Function)
+    End Function
+
     ''' <summary>Runs exe with mono and returns its exit code (-999 when it did not end in time).</summary>
     Public Function RunProgram(ByVal exe As String, ByVal args As String, Optional ByVal timeoutMs As Integer = 30000) As Integer
         Dim psi As New ProcessStartInfo("mono", """" & exe & """ " & args)

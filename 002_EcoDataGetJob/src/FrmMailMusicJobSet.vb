@@ -482,7 +482,7 @@ NEXT_LOOP:
         wkFileExt = C_FILEEXT
         wkFilter = C_FILTER
 
-        wkFileName = KSPCommonDialog.KSPShowOpenDialog(wkDir, _
+        wkFileName = DoShowOpenDialog(wkDir, _
                                                       wkInitialFileName, _
                                                       wkFileExt, _
                                                       wkFilter)

@@ -310,7 +310,7 @@ Public Class FrmSetLauncherJob
     strFilter = C_FILTER
 
     '### DIALOG
-    strSavePath = KSPShowOpenDialog(strInitDir, strDefFileName, strDefFileExt, strFilter)
+    strSavePath = DoShowOpenDialog(strInitDir, strDefFileName, strDefFileExt, strFilter)
 
     '### RESET CURRENT DIRECTORY
     Environment.CurrentDirectory = strCurrentDir

@@ -213,7 +213,7 @@ Public Class FrmSetMenuJob
         Dim filterSpec As String = C_FILTER     'フィルター
 
         'コモンダイアログ
-        allfilepath = KSPShowOpenDialog(initialDirectory, initalFile, extSbj, filterSpec)
+        allfilepath = DoShowOpenDialog(initialDirectory, initalFile, extSbj, filterSpec)
 
         '元の場所へ戻す
         System.Environment.CurrentDirectory = Loc_Dir

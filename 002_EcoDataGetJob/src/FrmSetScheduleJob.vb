@@ -290,7 +290,7 @@ Public Class FrmSetScheduleJob
         strFilter = C_FILTER
         Dim strFileName As String
 
-        strFileName = KSPShowOpenDialog(strInitDir, _
+        strFileName = DoShowOpenDialog(strInitDir, _
                                      strInitFileName, _
                                      C_FILEEXT, _
                                      strFilter)

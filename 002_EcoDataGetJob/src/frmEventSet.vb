@@ -270,7 +270,7 @@ Public Class frmEventSet
         fext = C_FILEEXT
         ffilter = C_FILTER
 
-        retFname = KSPCommonDialog.KSPShowOpenDialog(iniDir, defaultFname, fext, ffilter)
+        retFname = DoShowOpenDialog(iniDir, defaultFname, fext, ffilter)
         ' The current directory is restored in case the dialog changed it.
         System.Environment.CurrentDirectory = currntDir
         If retFname.Length < 1 Then
