@@ -77,6 +77,11 @@ Public Class EcoSettingsFormTests
             f.txtTimeM.Text = "30"
             f.cmbJob.Text = "REBOOT"
             ClickButton(f.btnSET)
+            ' Choosing another No. shows that slot.
+            f.cmbNo.SelectedIndex = 0
+            Assert.Equal("", f.cmbJob.Text)
+            f.cmbNo.SelectedIndex = 2
+            Assert.Equal("24 REBOOT", f.txtDateD.Text & " " & f.cmbJob.Text)
         End Using
         ModScheduleJob.G_ScheduleJob(3).DoClear()
         ModScheduleJob.DoReadScheduleJobInf()
@@ -85,6 +90,23 @@ Public Class EcoSettingsFormTests
             Assert.Equal("*/12/24 *:30", ModScheduleJob.DoMakeScheduleDate4Disp(.intYYYY, .intMM, .intDD) & " " & ModScheduleJob.DoMakeScheduleTime4Disp(.intHour, .intMinute))
         End With
         Assert.Equal("", ModScheduleJob.G_ScheduleJob(1).strJob)
+    End Sub
+
+    <Fact>
+    Public Sub BaseAndMailSoundFormsShowWhatIsSaved()
+        ModMailBaseInf.G_SelectMailNo = 2
+        ModMailBaseInf.G_SendFrSMTPPORT = 465
+        Using f As New frmBaseInf()
+            f.Show()
+            Assert.Equal(2, f.cmbSMTPPort.SelectedIndex)
+        End Using
+        ModMailMusicJob.G_MailMusicJob(1) = New ModMailMusicJob.T_MAILMUSICJOB With {.intNo = 1, .strJOBMAILTITLE = "t1", .strJOBWAVFILE = "", .strSendTo1 = "one@example.com", .strSendTo2 = "", .strSendTo3 = ""}
+        ModMailMusicJob.G_MailMusicJob(2) = New ModMailMusicJob.T_MAILMUSICJOB With {.intNo = 2, .strJOBMAILTITLE = "t2", .strJOBWAVFILE = "", .strSendTo1 = "two@example.com", .strSendTo2 = "", .strSendTo3 = ""}
+        Using f As New FrmMailMusicJobSet()
+            f.Show()
+            Assert.Equal("two@example.com", f.DataGridView1.Rows(1).Cells(1).Value)
+        End Using
+        Assert.Equal("two@example.com", ModMailMusicJob.G_MailMusicJob(2).strSendTo1)
     End Sub
 End Class
 

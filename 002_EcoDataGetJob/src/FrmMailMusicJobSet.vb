@@ -93,9 +93,6 @@ Public Class FrmMailMusicJobSet
                         End If
 
                         intCol += 1
-                        .strSendTo1 = txtSendTo01.Text.Trim
-                        .strSendTo2 = txtSendTo02.Text.Trim
-                        .strSendTo3 = txtSendTo03.Text.Trim
                         wkMailTo = ModOsirase.DoMakeMailTo(.strSendTo1, .strSendTo2, .strSendTo3)
                         Me.DataGridView1.Rows(intRow).Cells(intCol).Value = wkMailTo
                         intCol += 1

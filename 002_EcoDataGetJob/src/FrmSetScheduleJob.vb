@@ -18,8 +18,8 @@ Public Class FrmSetScheduleJob
         For i = 1 To 10
             cmbNo.Items.Add(i.ToString("00"))
         Next
-        ' Loc_No must be 1 to 10 here. This selection raises cmbNo.TextChanged, which also shows
-        ' the slot.
+        ' Loc_No must be 1 to 10 here. This selection raises cmbNo.SelectedIndexChanged (and
+        ' TextChanged on Windows), which also shows the slot.
         cmbNo.SelectedIndex = Loc_No - 1
         DoDispJobInf(Loc_No)
 
@@ -119,6 +119,8 @@ Public Class FrmSetScheduleJob
     End Sub
 
     Private Sub cmbNo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbNo.SelectedIndexChanged
+
+        DoDispJobInf(cmbNo.SelectedIndex + 1)
 
     End Sub
 

@@ -32,12 +32,12 @@ Public Class frmBaseInf
         cmbSMTPPort.Items.Add("587(TLS有り)")
         cmbSMTPPort.Items.Add("465(SSL有り)")
         cmbSMTPPort.Items.Add("587(SSLなし)")
-        ' On load this value is read as an index into the four entries above; out of range falls
-        ' back to 0 (auto).
-        If (G_SendFrSMTPPORT < 0) Or (G_SendFrSMTPPORT > 3) Then
-            G_SendFrSMTPPORT = 0
+        ' The saved choice (G_SelectMailNo) is an index into the four entries above; out of range
+        ' falls back to 0 (auto).
+        If (G_SelectMailNo < 0) Or (G_SelectMailNo > 3) Then
+            G_SelectMailNo = 0
         End If
-        cmbSMTPPort.SelectedIndex = G_SendFrSMTPPORT
+        cmbSMTPPort.SelectedIndex = G_SelectMailNo
         Call DoDispMailSample
     End Sub
 

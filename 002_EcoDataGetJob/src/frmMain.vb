@@ -405,6 +405,7 @@ Public Class frmMain
 
         DoInitOshirase()     'お知らせ処理初期化(メニュー処理、ランチャー処理、イベント測定)
         DoInitBeLinksProtocol()
+        DoInitDemandWath()
         DoDemandEcoViewerInit()
         DoReadNumKOKI()
         DoReadKOKIExistFlag()
@@ -744,6 +745,9 @@ Public Class frmMain
     End Sub
 
     Private Sub DoDispCompleteFlag()
+
+        ' The auto collection's complete flag: -1 reset, 0 last run not complete, 1 completed.
+        lblCompleteFlag.Text = G_AutoDataGet_CompleteFlag.ToString
 
     End Sub
 
