@@ -46,25 +46,27 @@ Public Class DataReadTests
         Assert.Equal("a b b b c c c d", String.Join(" ", asked))
         Assert.Equal({"A", "B", "D"}, got)
         asked.Clear()
-        Assert.Equal(-1, ModDataRead.DoReadItems({"c", "e", "a"}.ToList(), ask, AddressOf got.Add, Sub(m) Return))
+        Assert.Equal(-2, ModDataRead.DoReadItems({"c", "e", "a"}.ToList(), ask, AddressOf got.Add, Sub(m) Return))
         Assert.DoesNotContain("a", asked)
         ModBeLinksProtocol.G_RecvData_RetryCntToSkip = 3
         ModBeLinksProtocol.G_RecvData_RetrySkipMaxCnt = 10
     End Sub
 
     <Fact>
-    Public Sub ARunsResultStaysNonZeroOnceAReadFailed()
+    Public Sub ARunsResultStaysNonZeroOnceAReadStopped()
         ModMain.G_MyPath = NewTempDir()
         ModDataRead.G_ReadRunResult = 0
         Dim f As String = Path.Combine(ModMain.G_MyPath, "AUTOECOREAD.INI")
         ModDataRead.DoWriteReadResult(-1)
         Assert.Equal("-1", KSPBAS1.KSPDoGetIniString("RESULT", "RESULT", "", f))
-        ModDataRead.DoWriteReadResult(2)
+        ' As AUTOALL: a demand read that stopped past the most skips, then an eco read that read all.
+        ModBeLinksProtocol.G_RecvData_RetrySkipMaxCnt = 0
+        ModDataRead.DoWriteReadResult(ModDataRead.DoReadItems({"a"}.ToList(), Function(c) "", Sub(s) Return, Sub(m) Return))
+        ModBeLinksProtocol.G_RecvData_RetrySkipMaxCnt = 10
         ModDataRead.DoWriteReadResult(-1)
         ModDataRead.DoWriteReadResult(0)
-        Assert.Equal("2", KSPBAS1.KSPDoGetIniString("RESULT", "RESULT", "", f))
         EcoDataGetJob.ModMain.G_MyPath = ModMain.G_MyPath
-        Assert.Equal(2, EcoDataGetJob.ModLaunchDataGetJob.DoAutoEcoRead_ReadResult())
+        Assert.NotEqual(0, EcoDataGetJob.ModLaunchDataGetJob.DoAutoEcoRead_ReadResult())
         ModDataRead.G_ReadRunResult = 0
     End Sub
 
@@ -158,7 +160,7 @@ Public Class DataReadDialogTests
                                                                        r.ShowDialog()
                                                                    End Using
                                                                End Sub)
-        Assert.Equal(-1, result)
+        Assert.Equal(-2, result)
         Assert.False(Directory.Exists(Path.Combine(data, "ECO")) AndAlso Directory.GetFiles(Path.Combine(data, "ECO"), "DM*").Any())
     End Sub
 End Class

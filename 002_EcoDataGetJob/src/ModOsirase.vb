@@ -406,7 +406,8 @@ Module ModOsirase
 
             Logging.KSPWrite_Master_Log(Logging.G_MyLOGLevelNow, sLogMsg)
 
-            ModProcess.DoExecProc5MULTI(ModOsirase.C_SEMDMAIL_PROCESS, sParam)
+            ' Waits for SendMail, which ends at once while another copy of it runs.
+            ModProcess.DoExecProc2WithArg(ModOsirase.C_SEMDMAIL_PROCESS, sParam, 30000)
 
         Catch ex As Exception
 

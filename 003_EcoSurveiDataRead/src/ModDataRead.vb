@@ -38,7 +38,8 @@ Module ModDataRead
     ''' <summary>
     ''' Asks for each item in turn. An item not answered is asked again G_RecvData_RetryCntToSkip
     ''' times, then skipped; past G_RecvData_RetrySkipMaxCnt skips the run stops. Returns 0 when
-    ''' every item was read, the number skipped, or -1 when the run stopped.
+    ''' every item was read, the number skipped, or -2 when the run stopped (-1 marks a read under
+    ''' way, see DoWriteReadResult).
     ''' </summary>
     Public Function DoReadItems(ByVal cmds As List(Of String), ByVal ask As Func(Of String, String),
                                 ByVal got As Action(Of String), ByVal disp As Action(Of String)) As Integer
@@ -53,7 +54,7 @@ Module ModDataRead
                 iSkip += 1
                 disp("SKIP " & sCmd)
                 If iSkip > G_RecvData_RetrySkipMaxCnt Then
-                    Return -1
+                    Return -2
                 End If
             Else
                 disp("OK " & sCmd)
