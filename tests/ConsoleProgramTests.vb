@@ -8,7 +8,8 @@ Public Class DoAsAdminTests
     Public Sub StartsTheProgramOnItsCommandLine()
         Dim d As String = CopyPrograms("DoAsAdmin.exe")
         MakeScript(Path.Combine(d, "job1.sh"), Path.Combine(d, "ran1"))
-        Assert.Equal(0, RunProgram(Path.Combine(d, "DoAsAdmin.exe"), "job1.sh"))
+        ' A full path is taken as is (the INI test below joins a bare name to the folder).
+        Assert.Equal(0, RunProgram(Path.Combine(d, "DoAsAdmin.exe"), Path.Combine(d, "job1.sh")))
         Assert.True(WaitForFile(Path.Combine(d, "ran1")))
     End Sub
 

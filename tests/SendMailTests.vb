@@ -99,9 +99,14 @@ Public Class SendMailTests
         File.WriteAllText(Path.Combine(d, "mail.INI"), "[SENDMAIL]" & vbCrLf & "SENDTO=c@example.com,d@example.com" & vbCrLf &
                           "SUBJECT=INI件名" & vbCrLf & "BODY01=一行目" & vbCrLf & "BODY03=三行目" & vbCrLf, Encoding.GetEncoding("shift_jis"))
         File.Copy(Path.Combine(d, "mail.INI"), Path.Combine(d, "mail.TXT"))
+        Dim other As String = NewTempDir()
+        File.Copy(Path.Combine(d, "mail.INI"), Path.Combine(other, "mail.INI"))
         Assert.Equal(0, RunProgram(Path.Combine(d, "SendMail.exe"), "mail.TXT"))
         Assert.Equal(0, RunProgram(Path.Combine(d, "SendMail.exe"), "mail.INI"))
-        Dim m As String = Assert.Single(Servers.Received())
+        ' A full path is taken as is.
+        Assert.Equal(0, RunProgram(Path.Combine(d, "SendMail.exe"), Path.Combine(other, "mail.INI")))
+        Assert.Equal(2, Servers.Received().Length)
+        Dim m As String = Servers.Received()(1)
         Assert.Contains("RCPT: c@example.com,d@example.com" & vbLf & "TO: c@example.com, d@example.com" & vbLf & "SUBJECT: INI件名" & vbLf, m)
         Assert.Contains("一行目" & vbCrLf & "三行目", m.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf))
     End Sub

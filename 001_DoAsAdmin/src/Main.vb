@@ -37,9 +37,10 @@ Module Main
         ' Names under five characters count as no program, so the launcher ends without starting
         ' anything.
         If TransferExeName.Length >= 5 Then
-            ' A second character of ":" marks a drive path such as "C:\x.exe", which is used as
-            ' is; any other name is joined to the launcher's folder.
-            If TransferExeName.Substring(1, 1) = ":" Then
+            ' A second character of ":" marks a drive path such as "C:\x.exe", and a leading "/" a
+            ' full path of this machine; both are used as is. Any other name is joined to the
+            ' launcher's folder.
+            If TransferExeName.Substring(1, 1) = ":" Or TransferExeName.StartsWith("/") Then
                 ' Abs. Dir
                 ' arg是ドライブ指定有りなフルパスだ。
                 psi.FileName = TransferExeName

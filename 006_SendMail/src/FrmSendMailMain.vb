@@ -187,9 +187,9 @@ DoGetPar:
         If sFile Is Nothing Then Exit Sub
         If sFile.Length < 5 Then Exit Sub
 
-        ' A drive letter such as "C:" marks a full path; any other name is taken relative to
-        ' G_MyPath.
-        If sFile.Substring(1, 1) = ":" Then
+        ' A drive letter such as "C:" or a leading "/" marks a full path; any other name is taken
+        ' relative to G_MyPath.
+        If sFile.Substring(1, 1) = ":" Or sFile.StartsWith("/") Then
             sINIA = sFile
         Else
             sINIA = G_MyPath & "\" & sFile
