@@ -44,19 +44,22 @@ Public Class EcoJobTests
         Dim y As Integer = Now.Year
         File.WriteAllText(f, "[EVENT]" & vbCrLf &
                           "EVENT0001=1," & y & ",3,10,9,30,a@example.com,b@example.com,,3/10,会議," & vbCrLf &
+                          "EVENT0002=1," & y & ",3,10,9,30,c@example.com,,,3/10,同時," & vbCrLf &
                           "EVENT0003=1," & y & ",3,10,10,0,,,,,," & Path.GetDirectoryName(mark) & "/job.sh" & vbCrLf &
                           "EVENT0004=0," & y & ",3,10,8,0,c@example.com,,,,sent," & vbCrLf, Text.Encoding.GetEncoding("shift_jis"))
         Try
             ModOsirase.DoReadEventInf()
-            Assert.Equal(2, ModOsirase.G_EventCount)
+            Assert.Equal(3, ModOsirase.G_EventCount)
             ' A new event takes a number above the pending ones; a deleted one leaves file and memory.
             Assert.Equal(4, ModOsirase.DoGetEventNoForNewReg())
             Assert.Equal(0, ModOsirase.DoCheckAndExecuteEvent(y, 3, 10, 9, 29))
             Assert.Equal(0, ModOsirase.DoCheckAndExecuteEvent(y, 3, 11, 23, 59))
-            Assert.Equal(1, ModOsirase.DoCheckAndExecuteEvent(y, 3, 10, 9, 45))
+            ' Two events due together: each SendMail ends before the next starts, so both arrive.
+            Assert.Equal(2, ModOsirase.DoCheckAndExecuteEvent(y, 3, 10, 9, 45))
             Assert.Equal(0, ModOsirase.DoCheckAndExecuteEvent(y, 3, 10, 9, 46))
-            Assert.True(WaitFor(Function() Servers.Received().Length = 1))
+            Assert.True(WaitFor(Function() Servers.Received().Length = 2))
             Assert.Contains("RCPT: a@example.com,b@example.com" & vbLf, Servers.Received()(0))
+            Assert.Contains("RCPT: c@example.com" & vbLf, Servers.Received()(1))
             Assert.StartsWith("0,", KSPBAS1.KSPDoGetIniString("EVENT", "EVENT0001", "", f))
             ModOsirase.G_Event(3).DoDeleteSelectedEvent(y, 3)
             Assert.Equal(0, ModOsirase.DoCheckAndExecuteEvent(y, 3, 10, 11, 0))
@@ -88,26 +91,41 @@ Public Class EcoJobTests
     End Sub
 
     <Fact>
-    Public Sub RemoteUdpCommandRunsTheMailAndSoundJob()
+    Public Sub StartedPanelReadsItsSettingsAndRunsTheRemoteMailAndSoundJob()
         File.WriteAllText(Path.Combine(BinDir, "MAILMUSICJOB.INI"), "[MAILMUSICJOB]" & vbCrLf & "JOB03=m1@example.com,m2@example.com,,音声ジョブ,sound.wav" & vbCrLf, Text.Encoding.GetEncoding("shift_jis"))
         File.WriteAllBytes(Path.Combine(BinDir, "sound.wav"), Text.Encoding.ASCII.GetBytes("RIFF" & New String("x"c, 4) & "WAVEfmt "))
+        File.WriteAllText(Path.Combine(BinDir, "DemandWatch.ini"), "[SENDTO]" & vbCrLf & "ADDRESS02=b@example.com" & vbCrLf)
+        File.WriteAllText(Path.Combine(BinDir, "PROTOCOL.INI"), "[SPECIFIEDTIME]" & vbCrLf & "SELECT=3" & vbCrLf & "SELECTDAYRANGE=1" & vbCrLf & "HOURTO=23" & vbCrLf & "MINUTO=59" & vbCrLf)
         File.Delete(Path.Combine(BinDir, "PLAYWAV.LOG"))
-        ModMailMusicJob.DoReadMailMusicJobInf()
-        KSPAsyncUDP.KSPUDP_RecvAsync()
+        ModDemandWatch.G_SendTo(2) = ""
+        ' The panel starts the UDP receive, and runs what it receives on its own thread.
+        Dim f As New frmMain()
+        Dim onForm As Func(Of Func(Of Boolean), Boolean) = Function(c) WaitFor(Function()
+                                                                                   Windows.Forms.Application.DoEvents()
+                                                                                   Return c()
+                                                                               End Function)
         Try
+            f.Show()
+            Assert.Equal("b@example.com", ModDemandWatch.G_SendTo(2))
+            ' Inside the collection window each tick shows the complete flag, -1 after the reset.
+            Assert.True(onForm(Function() f.lblCompleteFlag.Text = "-1"))
             Using u As New UdpClient()
                 For i As Integer = 1 To 5
                     Dim b() As Byte = Text.Encoding.UTF8.GetBytes("0777#####0003#####$$")
                     u.Send(b, b.Length, "127.0.0.1", KSPAsyncUDP.KSD_UDPRecvPort)
                 Next
             End Using
-            Assert.True(WaitFor(Function() Servers.Received().Length > 0))
+            Assert.True(onForm(Function() Servers.Received().Length > 0))
             Assert.Contains("RCPT: m1@example.com,m2@example.com" & vbLf & "TO: m1@example.com, m2@example.com" & vbLf & "SUBJECT: 音声ジョブ", Servers.Received()(0))
-            Assert.True(WaitFor(Function() File.Exists(Path.Combine(BinDir, "PLAYWAV.LOG")) AndAlso File.ReadAllText(Path.Combine(BinDir, "PLAYWAV.LOG")).StartsWith("PLAY ")))
+            Assert.True(onForm(Function() File.Exists(Path.Combine(BinDir, "PLAYWAV.LOG")) AndAlso File.ReadAllText(Path.Combine(BinDir, "PLAYWAV.LOG")).StartsWith("PLAY ")))
             Threading.Thread.Sleep(1000)
             Assert.Single(Servers.Received())
         Finally
-            File.Delete(Path.Combine(BinDir, "MAILMUSICJOB.INI"))
+            For Each n As String In {"MAILMUSICJOB.INI", "DemandWatch.ini", "PROTOCOL.INI"}
+                File.Delete(Path.Combine(BinDir, n))
+            Next
+            ' Disposed, not closed: its FormClosed ends the UDP receive for the rest of the run.
+            f.Dispose()
         End Try
     End Sub
 
@@ -139,7 +157,15 @@ Public Class EcoJobTests
         Try
             Assert.True(WaitFor(Function() File.Exists(log) AndAlso File.ReadAllText(log).Contains("Start.")))
         Finally
-            Process.Start("pkill", "-f LAUNCHER.exe").WaitForExit()
+            ' Ends only the LAUNCHER this test started: a child of this process.
+            For Each p As Process In Process.GetProcesses()
+                Try
+                    Dim stat As String = File.ReadAllText("/proc/" & p.Id & "/stat")
+                    If stat.Substring(stat.LastIndexOf(")"c) + 2).Split(" "c)(1) = Process.GetCurrentProcess().Id.ToString() AndAlso
+                       File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains("LAUNCHER.exe") Then p.Kill()
+                Catch ex As Exception
+                End Try
+            Next
         End Try
     End Sub
 

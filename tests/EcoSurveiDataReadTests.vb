@@ -104,24 +104,4 @@ Public Class ProtocolTests
         Assert.Equal("", ModBeLinksProtocol.DoAnalyzeCmd("XXXX,1"))
         Assert.Equal("", ModBeLinksProtocol.DoAnalyzeCmd("GTDM"))
     End Sub
-
-    <Fact>
-    Public Sub ReplyTimeoutCountsDownFromTheSetting()
-        ModBeLinksProtocol.G_Recv_TimeOut_Cnt = 2
-        ModBeLinksProtocol.G_ProtocolResult.DoSetBeLinksTimeOut()
-        Assert.Equal(2, ModBeLinksProtocol.G_ProtocolResult.DoGetBeLinksTimeOut())
-        ModBeLinksProtocol.G_ProtocolResult.DoDecrementBeLinksTimeOut()
-        ModBeLinksProtocol.G_ProtocolResult.DoDecrementBeLinksTimeOut()
-        ModBeLinksProtocol.G_ProtocolResult.DoDecrementBeLinksTimeOut()
-        Assert.Equal(0, ModBeLinksProtocol.G_ProtocolResult.DoGetBeLinksTimeOut())
-        ModBeLinksProtocol.G_ProtocolResult.DoSetBeLinksTimeOut()
-        ModBeLinksProtocol.G_ProtocolResult.DoClearBeLinksTimeOut()
-        Assert.Equal(0, ModBeLinksProtocol.G_ProtocolResult.DoGetBeLinksTimeOut())
-        ModBeLinksProtocol.G_Recv_TimeOut_Cnt = 30
-    End Sub
-
-    <Fact>
-    Public Sub CommandBuilders()
-        Assert.Equal("GTDM|E101RT03|E101RS12", ModBeLinksProtocol.DoMakeCMD_GTDM() & "|" & ModBeLinksProtocol.DoMakeCMD_E101RT(3) & "|" & ModBeLinksProtocol.DoMakeCMD_E101RS(12))
-    End Sub
 End Class

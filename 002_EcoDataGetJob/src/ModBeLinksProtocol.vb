@@ -64,9 +64,6 @@ Module ModBeLinksProtocol
         Public Sub DoSetLastSentCMD(ByVal sCmd As String)
             Loc_LastSentCMD = sCmd
         End Sub
-        Public Function DoGetLastSentCMD() As String
-            Return Loc_LastSentCMD
-        End Function
         Public Sub DoClearAnalyzePhaseNo()
             AnalyzePhaseNo = 0
         End Sub
