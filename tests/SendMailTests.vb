@@ -132,6 +132,7 @@ Public Class SendMailTests
     <Theory>
     <InlineData(1, "starttls")>
     <InlineData(2, "smtps")>
+    <InlineData(3, "starttls")>
     Public Sub TlsModesSendThroughATrustedCertificate(ByVal mode As Integer, ByVal tls As String)
         Dim port As Integer = FreePort()
         Using server As Process = Servers.StartSmtp(port, tls)

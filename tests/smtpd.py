@@ -1,8 +1,9 @@
 """Test SMTP server (Debian's python3-aiosmtpd) on 127.0.0.1.
 
 usage: smtpd.py PORT OUTDIR USER PASSWORD [starttls|smtps CERT KEY]
-Accepts AUTH PLAIN/LOGIN for USER/PASSWORD without TLS, and saves each message to OUTDIR as
-N.txt: "RCPT: a,b", "TO: ...", "SUBJECT: ..." decoded, an empty line, then the decoded body.
+Accepts AUTH PLAIN/LOGIN for USER/PASSWORD without TLS (in starttls mode only after STARTTLS), and
+saves each message to OUTDIR as N.txt: "RCPT: a,b", "TO: ...", "SUBJECT: ..." decoded, an empty
+line, then the decoded body.
 """
 import email, email.policy, os, ssl, sys, time
 from aiosmtpd.controller import Controller
@@ -34,7 +35,7 @@ def authenticator(server, session, envelope, mechanism, auth_data):
 
 
 controller = Controller(Saver(), hostname="127.0.0.1", port=port, authenticator=authenticator,
-                        auth_require_tls=False, decode_data=False,
+                        auth_require_tls=(mode == "starttls"), decode_data=False,
                         tls_context=context if mode == "starttls" else None,
                         require_starttls=False,
                         ssl_context=context if mode == "smtps" else None,

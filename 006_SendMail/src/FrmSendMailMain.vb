@@ -68,7 +68,7 @@ Public Class FrmSendMailMain
 DoGetPar:
         ' 起動パラメータチェック
         iRep = DoGetParameter(iRet, sPar1, sPar2)
-        ' A negative result ends without sending; argument counts other than 1 or 2 return 0.
+        ' A negative result ends without sending; argument counts other than 1 or 2 return -1.
         If iRep < 0 Then
             End
         End If
@@ -113,6 +113,8 @@ DoGetPar:
                 iRet = DoGetParameter1(intParCnt, sPar1, sPar2)
             Case 2
                 iRet = DoGetParameter2(intParCnt, sPar1, sPar2)
+            Case Else
+                iRet = -1
 
         End Select
 

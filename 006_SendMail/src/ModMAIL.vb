@@ -93,146 +93,147 @@ Module ModMAIL
         Dim sCSet As String = Loc_CSet
 
         'Sockを接続
-        Dim cTcp As New System.Net.Sockets.TcpClient()
-        cTcp.Connect(sSMTPSv, sSMTPPort)
+        Using cTcp As New System.Net.Sockets.TcpClient()
+            cTcp.Connect(sSMTPSv, sSMTPPort)
 
-        Dim stm As Object = cTcp.GetStream()
-        Dim cRes As String
-
-
-        '受信
-        cRes = KspStreamWriteAndRead(stm, "", sCSet)
-        If Not cRes.StartsWith("2") Then
-            Throw New Exception("エラー:" & cRes)
-        End If
-
-        'EHLO送信
-        'EHLOコマンドは自分のマシンのホスト名
-        Dim hostname As String = System.Net.Dns.GetHostName()
-        cRes = KspStreamWriteAndRead(stm, "EHLO " & hostname & vbCrLf, sCSet)
-        If Not cRes.StartsWith("2") Then
-            Throw New Exception("エラー:" & cRes)
-        End If
-
-        '成功時:250
-
-        '暗号化通信を開始
-        cRes = KspStreamWriteAndRead(stm, "STARTTLS" & vbCrLf, sCSet)
-        If Not cRes.StartsWith("2") Then
-            Throw New Exception("エラー:" & cRes)
-        End If
-
-        stm = New System.Net.Security.SslStream(cTcp.GetStream())
-        stm.AuthenticateAsClient(sSMTPSv)
-
-        '再度EHLO送信
-        cRes = KspStreamWriteAndRead(stm, "EHLO " & hostname & vbCrLf, sCSet)
-        If Not cRes.StartsWith("2") Then
-            Throw New Exception("エラー:" & cRes)
-        End If
+            Dim stm As Object = cTcp.GetStream()
+            Dim cRes As String
 
 
-        '認証(PLAIN auth)
-        cRes = KspStreamWriteAndRead(stm, "AUTH PLAIN" & vbCrLf, sCSet)
-        If Not cRes.StartsWith("502") Then
-            '"502 " 認証をサポートしていない
-            If Not cRes.StartsWith("3") Then
-                '"334 " 大丈夫っぽい
-
-                Throw New Exception("エラー:" & cRes)
-
-            End If
-
-            Dim str As String = sMailSvUser & vbNullChar & _
-                sMailSvUser & vbNullChar & _
-                sPASS
-
-            cRes = KspStreamWriteAndRead(stm, KspEnc_Base64_1(str, sCSet) & vbCrLf, sCSet)
-
+            '受信
+            cRes = KspStreamWriteAndRead(stm, "", sCSet)
             If Not cRes.StartsWith("2") Then
-                '235 2.7.0 Authentication successful
                 Throw New Exception("エラー:" & cRes)
             End If
-        End If
 
-        '送信者メールアドレス
-        'sFromMailAdrからメールアドレスを取り出す
-        sFromMailAdr = sFromMailAdr.Trim()
-        Dim asFrom As New System.Net.Mail.MailAddress(sFromMailAdr)
-        Dim headerFrAdr As String = asFrom.Address
+            'EHLO送信
+            'EHLOコマンドは自分のマシンのホスト名
+            Dim hostname As String = System.Net.Dns.GetHostName()
+            cRes = KspStreamWriteAndRead(stm, "EHLO " & hostname & vbCrLf, sCSet)
+            If Not cRes.StartsWith("2") Then
+                Throw New Exception("エラー:" & cRes)
+            End If
 
-        cRes = KspStreamWriteAndRead(stm, "MAIL FROM:<" & headerFrAdr & ">" & vbCrLf, sCSet)
-        If Not cRes.StartsWith("2") Then
             '成功時:250
-            '失敗時:カレントのまま
-            Throw New Exception("エラー:" & cRes)
-        End If
 
-        '宛先メールアドレス
-        'sSendToからメールアドレスを取り出す
-        sSendTo = sSendTo.Trim()
-        '(宛先は","区切りで複数可。1件ずつRCPT TOを送る)
-        Dim asTos As New System.Net.Mail.MailAddressCollection()
-        asTos.Add(sSendTo)
-        For Each asTo As System.Net.Mail.MailAddress In asTos
-            cRes = KspStreamWriteAndRead(stm, "RCPT TO:<" & asTo.Address & ">" & vbCrLf, sCSet)
+            '暗号化通信を開始
+            cRes = KspStreamWriteAndRead(stm, "STARTTLS" & vbCrLf, sCSet)
+            If Not cRes.StartsWith("2") Then
+                Throw New Exception("エラー:" & cRes)
+            End If
+
+            stm = New System.Net.Security.SslStream(cTcp.GetStream())
+            stm.AuthenticateAsClient(sSMTPSv)
+
+            '再度EHLO送信
+            cRes = KspStreamWriteAndRead(stm, "EHLO " & hostname & vbCrLf, sCSet)
+            If Not cRes.StartsWith("2") Then
+                Throw New Exception("エラー:" & cRes)
+            End If
+
+
+            '認証(PLAIN auth)
+            cRes = KspStreamWriteAndRead(stm, "AUTH PLAIN" & vbCrLf, sCSet)
+            If Not cRes.StartsWith("502") Then
+                '"502 " 認証をサポートしていない
+                If Not cRes.StartsWith("3") Then
+                    '"334 " 大丈夫っぽい
+
+                    Throw New Exception("エラー:" & cRes)
+
+                End If
+
+                Dim str As String = sMailSvUser & vbNullChar & _
+                    sMailSvUser & vbNullChar & _
+                    sPASS
+
+                cRes = KspStreamWriteAndRead(stm, KspEnc_Base64_1(str, sCSet) & vbCrLf, sCSet)
+
+                If Not cRes.StartsWith("2") Then
+                    '235 2.7.0 Authentication successful
+                    Throw New Exception("エラー:" & cRes)
+                End If
+            End If
+
+            '送信者メールアドレス
+            'sFromMailAdrからメールアドレスを取り出す
+            sFromMailAdr = sFromMailAdr.Trim()
+            Dim asFrom As New System.Net.Mail.MailAddress(sFromMailAdr)
+            Dim headerFrAdr As String = asFrom.Address
+
+            cRes = KspStreamWriteAndRead(stm, "MAIL FROM:<" & headerFrAdr & ">" & vbCrLf, sCSet)
             If Not cRes.StartsWith("2") Then
                 '成功時:250
                 '失敗時:カレントのまま
                 Throw New Exception("エラー:" & cRes)
             End If
-        Next
 
-        'DATAコマンドを開始(「.\r\n」で終了)
-        cRes = KspStreamWriteAndRead(stm, "DATA" & vbCrLf, sCSet)
-        If Not cRes.StartsWith("2") And Not cRes.StartsWith("3") Then
-            '"3xx"なら次の入力へ
-            Throw New Exception("エラー:" & cRes)
-        End If
+            '宛先メールアドレス
+            'sSendToからメールアドレスを取り出す
+            sSendTo = sSendTo.Trim()
+            '(宛先は","区切りで複数可。1件ずつRCPT TOを送る)
+            Dim asTos As New System.Net.Mail.MailAddressCollection()
+            asTos.Add(sSendTo)
+            For Each asTo As System.Net.Mail.MailAddress In asTos
+                cRes = KspStreamWriteAndRead(stm, "RCPT TO:<" & asTo.Address & ">" & vbCrLf, sCSet)
+                If Not cRes.StartsWith("2") Then
+                    '成功時:250
+                    '失敗時:カレントのまま
+                    Throw New Exception("エラー:" & cRes)
+                End If
+            Next
 
-        'ヘッダ
-        Dim req As String = ""
-        'sFromMailAdrから表示名を取り出す
-        Dim asFromDispName As New System.Net.Mail.MailAddress(sFromMailAdr)
-        Dim headerFrName As String = asFromDispName.DisplayName
+            'DATAコマンドを開始(「.\r\n」で終了)
+            cRes = KspStreamWriteAndRead(stm, "DATA" & vbCrLf, sCSet)
+            If Not cRes.StartsWith("2") And Not cRes.StartsWith("3") Then
+                '"3xx"なら次の入力へ
+                Throw New Exception("エラー:" & cRes)
+            End If
 
-        req = req & "From: " & KspEnc_Base64_2(headerFrName, sCSet) & _
-                     "<" & headerFrAdr & ">" & vbCrLf
+            'ヘッダ
+            Dim req As String = ""
+            'sFromMailAdrから表示名を取り出す
+            Dim asFromDispName As New System.Net.Mail.MailAddress(sFromMailAdr)
+            Dim headerFrName As String = asFromDispName.DisplayName
 
-        'sSendToから表示名を取り出す
-        req = req & "To: " & String.Join(", ", asTos.Select(Function(a) KspEnc_Base64_2(a.DisplayName, sCSet) & _
-                     "<" & a.Address & ">")) & vbCrLf
-        req = req & "Subject: " & KspEnc_Base64_2(strSubj, sCSet) & vbCrLf
+            req = req & "From: " & KspEnc_Base64_2(headerFrName, sCSet) & _
+                         "<" & headerFrAdr & ">" & vbCrLf
+
+            'sSendToから表示名を取り出す
+            req = req & "To: " & String.Join(", ", asTos.Select(Function(a) KspEnc_Base64_2(a.DisplayName, sCSet) & _
+                         "<" & a.Address & ">")) & vbCrLf
+            req = req & "Subject: " & KspEnc_Base64_2(strSubj, sCSet) & vbCrLf
 
 
-        'ここはお好みですが、ASCII以外の文字を使用するなら下記は必須っぽい
-        req = req & "MIME-Version: 1.0" & vbCrLf
+            'ここはお好みですが、ASCII以外の文字を使用するなら下記は必須っぽい
+            req = req & "MIME-Version: 1.0" & vbCrLf
 
-        req = req & "Content-Type: text/plain; charset=" & Chr(34) & sCSet & Chr(34) & vbCrLf
+            req = req & "Content-Type: text/plain; charset=" & Chr(34) & sCSet & Chr(34) & vbCrLf
 
-        req = req & "Content-Transfer-Encoding: 7bit" & vbCrLf
-        req = req & vbCrLf
+            req = req & "Content-Transfer-Encoding: 7bit" & vbCrLf
+            req = req & vbCrLf
 
-        '本文
-        req = req & strBody & vbCrLf
+            '本文
+            req = req & strBody & vbCrLf
 
-        '行頭の"."は".."に置換
-        req = req.Replace(vbCrLf & "." & vbCrLf, vbCrLf & ".." & vbCrLf)
-        '「\r\n.\r\n」を追加して送信終了
-        req = req & vbCrLf & "." & vbCrLf
+            '行頭の"."は".."に置換
+            req = req.Replace(vbCrLf & ".", vbCrLf & "..")
+            '「\r\n.\r\n」を追加して送信終了
+            req = req & vbCrLf & "." & vbCrLf
 
-        cRes = KspStreamWriteAndRead(stm, req, sCSet)
-        If Not cRes.StartsWith("2") Then
-            '成功時:250
-            '失敗時:カレントのまま
-            Throw New Exception("エラー:" & cRes)
-        End If
+            cRes = KspStreamWriteAndRead(stm, req, sCSet)
+            If Not cRes.StartsWith("2") Then
+                '成功時:250
+                '失敗時:カレントのまま
+                Throw New Exception("エラー:" & cRes)
+            End If
 
-        cRes = KspStreamWriteAndRead(stm, "QUIT" & vbCrLf, sCSet)
-        If Not cRes.StartsWith("2") Then
-            '221 Closing Channel
-            Throw New Exception("エラー:" & cRes)
-        End If
+            cRes = KspStreamWriteAndRead(stm, "QUIT" & vbCrLf, sCSet)
+            If Not cRes.StartsWith("2") Then
+                '221 Closing Channel
+                Throw New Exception("エラー:" & cRes)
+            End If
+        End Using
 
 
     End Sub
@@ -266,133 +267,134 @@ Module ModMAIL
         Dim sCSet As String = Loc_CSet
 
         'Sockを接続
-        Dim cTcp As New System.Net.Sockets.TcpClient()
-        cTcp.Connect(sSMTPSv, sSMTPPort)
+        Using cTcp As New System.Net.Sockets.TcpClient()
+            cTcp.Connect(sSMTPSv, sSMTPPort)
 
-        Dim stm As New System.Net.Security.SslStream(cTcp.GetStream())
-        stm.AuthenticateAsClient(sSMTPSv)
+            Dim stm As New System.Net.Security.SslStream(cTcp.GetStream())
+            stm.AuthenticateAsClient(sSMTPSv)
 
-        Dim cRes As String
-        Dim req As String = ""
-
-
-        '受信
-        cRes = KspStreamWriteAndRead(stm, "", sCSet)
-        If Not cRes.StartsWith("2") Then
-            Throw New Exception("エラー:" & cRes)
-        End If
-
-        'EHLO送信
-        'EHLOコマンドは自分のマシンのホスト名
-        Dim hostname As String = System.Net.Dns.GetHostName()
-        cRes = KspStreamWriteAndRead(stm, "EHLO " & hostname & vbCrLf, sCSet)
-        If Not cRes.StartsWith("2") Then
-            Throw New Exception("エラー:" & cRes)
-        End If
-        '成功時:250
+            Dim cRes As String
+            Dim req As String = ""
 
 
-        '認証(PLAIN auth)
-        cRes = KspStreamWriteAndRead(stm, "AUTH PLAIN" & vbCrLf, sCSet)
-        If Not cRes.StartsWith("502") Then
-            '"502 " 認証をサポートしていない
-            If Not cRes.StartsWith("3") Then
-                '"334 " 大丈夫っぽい
-
-                Throw New Exception("エラー:" & cRes)
-
-            End If
-
-            Dim str As String = sMailSvUser & vbNullChar & _
-                sMailSvUser & vbNullChar & _
-                sPASS
-
-            cRes = KspStreamWriteAndRead(stm, KspEnc_Base64_1(str, sCSet) & vbCrLf, sCSet)
-
+            '受信
+            cRes = KspStreamWriteAndRead(stm, "", sCSet)
             If Not cRes.StartsWith("2") Then
-                '235 2.7.0 Authentication successful
                 Throw New Exception("エラー:" & cRes)
             End If
-        End If
 
-        '送信者メールアドレス
-        'sFromMailAdrからメールアドレスを取り出す
-        sFromMailAdr = sFromMailAdr.Trim()
-        Dim asFrom As New System.Net.Mail.MailAddress(sFromMailAdr)
-        Dim headerFrAdr As String = asFrom.Address
-
-        cRes = KspStreamWriteAndRead(stm, "MAIL FROM:<" & headerFrAdr & ">" & vbCrLf, sCSet)
-        If Not cRes.StartsWith("2") Then
+            'EHLO送信
+            'EHLOコマンドは自分のマシンのホスト名
+            Dim hostname As String = System.Net.Dns.GetHostName()
+            cRes = KspStreamWriteAndRead(stm, "EHLO " & hostname & vbCrLf, sCSet)
+            If Not cRes.StartsWith("2") Then
+                Throw New Exception("エラー:" & cRes)
+            End If
             '成功時:250
-            '失敗時:カレントのまま
-            Throw New Exception("エラー:" & cRes)
-        End If
 
-        '宛先メールアドレス
-        'sSendToからメールアドレスを取り出す
-        sSendTo = sSendTo.Trim()
-        '(宛先は","区切りで複数可。1件ずつRCPT TOを送る)
-        Dim asTos As New System.Net.Mail.MailAddressCollection()
-        asTos.Add(sSendTo)
-        For Each asTo As System.Net.Mail.MailAddress In asTos
-            cRes = KspStreamWriteAndRead(stm, "RCPT TO:<" & asTo.Address & ">" & vbCrLf, sCSet)
+
+            '認証(PLAIN auth)
+            cRes = KspStreamWriteAndRead(stm, "AUTH PLAIN" & vbCrLf, sCSet)
+            If Not cRes.StartsWith("502") Then
+                '"502 " 認証をサポートしていない
+                If Not cRes.StartsWith("3") Then
+                    '"334 " 大丈夫っぽい
+
+                    Throw New Exception("エラー:" & cRes)
+
+                End If
+
+                Dim str As String = sMailSvUser & vbNullChar & _
+                    sMailSvUser & vbNullChar & _
+                    sPASS
+
+                cRes = KspStreamWriteAndRead(stm, KspEnc_Base64_1(str, sCSet) & vbCrLf, sCSet)
+
+                If Not cRes.StartsWith("2") Then
+                    '235 2.7.0 Authentication successful
+                    Throw New Exception("エラー:" & cRes)
+                End If
+            End If
+
+            '送信者メールアドレス
+            'sFromMailAdrからメールアドレスを取り出す
+            sFromMailAdr = sFromMailAdr.Trim()
+            Dim asFrom As New System.Net.Mail.MailAddress(sFromMailAdr)
+            Dim headerFrAdr As String = asFrom.Address
+
+            cRes = KspStreamWriteAndRead(stm, "MAIL FROM:<" & headerFrAdr & ">" & vbCrLf, sCSet)
             If Not cRes.StartsWith("2") Then
                 '成功時:250
                 '失敗時:カレントのまま
                 Throw New Exception("エラー:" & cRes)
             End If
-        Next
 
-        'DATAコマンドを開始(「.\r\n」で終了)
-        cRes = KspStreamWriteAndRead(stm, "DATA" & vbCrLf, sCSet)
-        If Not cRes.StartsWith("2") And Not cRes.StartsWith("3") Then
-            '"3xx"なら次の入力へ
-            Throw New Exception("エラー:" & cRes)
-        End If
+            '宛先メールアドレス
+            'sSendToからメールアドレスを取り出す
+            sSendTo = sSendTo.Trim()
+            '(宛先は","区切りで複数可。1件ずつRCPT TOを送る)
+            Dim asTos As New System.Net.Mail.MailAddressCollection()
+            asTos.Add(sSendTo)
+            For Each asTo As System.Net.Mail.MailAddress In asTos
+                cRes = KspStreamWriteAndRead(stm, "RCPT TO:<" & asTo.Address & ">" & vbCrLf, sCSet)
+                If Not cRes.StartsWith("2") Then
+                    '成功時:250
+                    '失敗時:カレントのまま
+                    Throw New Exception("エラー:" & cRes)
+                End If
+            Next
 
-        'ヘッダ
-        req = ""
-        'sFromMailAdrから表示名を取り出す
-        Dim asFromDispName As New System.Net.Mail.MailAddress(sFromMailAdr)
-        Dim headerFrName As String = asFromDispName.DisplayName
+            'DATAコマンドを開始(「.\r\n」で終了)
+            cRes = KspStreamWriteAndRead(stm, "DATA" & vbCrLf, sCSet)
+            If Not cRes.StartsWith("2") And Not cRes.StartsWith("3") Then
+                '"3xx"なら次の入力へ
+                Throw New Exception("エラー:" & cRes)
+            End If
 
-        req = req & "From: " & KspEnc_Base64_2(headerFrName, sCSet) & _
-                     "<" & headerFrAdr & ">" & vbCrLf
+            'ヘッダ
+            req = ""
+            'sFromMailAdrから表示名を取り出す
+            Dim asFromDispName As New System.Net.Mail.MailAddress(sFromMailAdr)
+            Dim headerFrName As String = asFromDispName.DisplayName
 
-        'sSendToから表示名を取り出す
-        req = req & "To: " & String.Join(", ", asTos.Select(Function(a) KspEnc_Base64_2(a.DisplayName, sCSet) & _
-                     "<" & a.Address & ">")) & vbCrLf
-        req = req & "Subject: " & KspEnc_Base64_2(strSubj, sCSet) & vbCrLf
+            req = req & "From: " & KspEnc_Base64_2(headerFrName, sCSet) & _
+                         "<" & headerFrAdr & ">" & vbCrLf
+
+            'sSendToから表示名を取り出す
+            req = req & "To: " & String.Join(", ", asTos.Select(Function(a) KspEnc_Base64_2(a.DisplayName, sCSet) & _
+                         "<" & a.Address & ">")) & vbCrLf
+            req = req & "Subject: " & KspEnc_Base64_2(strSubj, sCSet) & vbCrLf
 
 
-        'ここはお好みですが、ASCII以外の文字を使用するなら下記は必須っぽい
-        req = req & "MIME-Version: 1.0" & vbCrLf
+            'ここはお好みですが、ASCII以外の文字を使用するなら下記は必須っぽい
+            req = req & "MIME-Version: 1.0" & vbCrLf
 
-        req = req & "Content-Type: text/plain; charset=" & Chr(34) & sCSet & Chr(34) & vbCrLf
+            req = req & "Content-Type: text/plain; charset=" & Chr(34) & sCSet & Chr(34) & vbCrLf
 
-        req = req & "Content-Transfer-Encoding: 7bit" & vbCrLf
-        req = req & vbCrLf
+            req = req & "Content-Transfer-Encoding: 7bit" & vbCrLf
+            req = req & vbCrLf
 
-        '本文
-        req = req & strBody & vbCrLf
+            '本文
+            req = req & strBody & vbCrLf
 
-        '行頭の"."は".."に置換
-        req = req.Replace(vbCrLf & "." & vbCrLf, vbCrLf & ".." & vbCrLf)
-        '「\r\n.\r\n」を追加して送信終了
-        req = req & vbCrLf & "." & vbCrLf
+            '行頭の"."は".."に置換
+            req = req.Replace(vbCrLf & ".", vbCrLf & "..")
+            '「\r\n.\r\n」を追加して送信終了
+            req = req & vbCrLf & "." & vbCrLf
 
-        cRes = KspStreamWriteAndRead(stm, req, sCSet)
-        If Not cRes.StartsWith("2") Then
-            '成功時:250
-            '失敗時:カレントのまま
-            Throw New Exception("エラー:" & cRes)
-        End If
+            cRes = KspStreamWriteAndRead(stm, req, sCSet)
+            If Not cRes.StartsWith("2") Then
+                '成功時:250
+                '失敗時:カレントのまま
+                Throw New Exception("エラー:" & cRes)
+            End If
 
-        cRes = KspStreamWriteAndRead(stm, "QUIT" & vbCrLf, sCSet)
-        If Not cRes.StartsWith("2") Then
-            '221 Closing Channel
-            Throw New Exception("エラー:" & cRes)
-        End If
+            cRes = KspStreamWriteAndRead(stm, "QUIT" & vbCrLf, sCSet)
+            If Not cRes.StartsWith("2") Then
+                '221 Closing Channel
+                Throw New Exception("エラー:" & cRes)
+            End If
+        End Using
 
 
     End Sub
@@ -426,132 +428,149 @@ Module ModMAIL
         Dim sCSet As String = Loc_CSet
 
         'Sockを接続
-        Dim cTcp As New System.Net.Sockets.TcpClient()
-        cTcp.Connect(sSMTPSv, sSMTPPort)
+        Using cTcp As New System.Net.Sockets.TcpClient()
+            cTcp.Connect(sSMTPSv, sSMTPPort)
 
-        Dim stm As System.Net.Sockets.NetworkStream = cTcp.GetStream()
+            Dim stm As Object = cTcp.GetStream()
 
-        Dim cRes As String
-        Dim req As String = ""
-
-
-        '受信
-        cRes = KspStreamWriteAndRead(stm, "", sCSet)
-        If Not cRes.StartsWith("2") Then
-            Throw New Exception("エラー:" & cRes)
-        End If
-
-        'EHLO送信
-        'EHLOコマンドは自分のマシンのホスト名
-        Dim hostname As String = System.Net.Dns.GetHostName()
-        cRes = KspStreamWriteAndRead(stm, "EHLO " & hostname & vbCrLf, sCSet)
-        If Not cRes.StartsWith("2") Then
-            Throw New Exception("エラー:" & cRes)
-        End If
-        '成功時:250
+            Dim cRes As String
+            Dim req As String = ""
 
 
-        '認証(PLAIN auth)
-        cRes = KspStreamWriteAndRead(stm, "AUTH PLAIN" & vbCrLf, sCSet)
-        If Not cRes.StartsWith("502") Then
-            '"502 " 認証をサポートしていない
-            If Not cRes.StartsWith("3") Then
-                '"334 " 大丈夫っぽい
-
-                Throw New Exception("エラー:" & cRes)
-
-            End If
-
-            Dim str As String = sMailSvUser & vbNullChar & _
-                sMailSvUser & vbNullChar & _
-                sPASS
-
-            cRes = KspStreamWriteAndRead(stm, KspEnc_Base64_1(str, sCSet) & vbCrLf, sCSet)
-
+            '受信
+            cRes = KspStreamWriteAndRead(stm, "", sCSet)
             If Not cRes.StartsWith("2") Then
-                '235 2.7.0 Authentication successful
                 Throw New Exception("エラー:" & cRes)
             End If
-        End If
 
-        '送信者メールアドレス
-        'sFromMailAdrからメールアドレスを取り出す
-        sFromMailAdr = sFromMailAdr.Trim()
-        Dim asFrom As New System.Net.Mail.MailAddress(sFromMailAdr)
-        Dim headerFrAdr As String = asFrom.Address
-
-        cRes = KspStreamWriteAndRead(stm, "MAIL FROM:<" & headerFrAdr & ">" & vbCrLf, sCSet)
-        If Not cRes.StartsWith("2") Then
+            'EHLO送信
+            'EHLOコマンドは自分のマシンのホスト名
+            Dim hostname As String = System.Net.Dns.GetHostName()
+            cRes = KspStreamWriteAndRead(stm, "EHLO " & hostname & vbCrLf, sCSet)
+            If Not cRes.StartsWith("2") Then
+                Throw New Exception("エラー:" & cRes)
+            End If
             '成功時:250
-            '失敗時:カレントのまま
-            Throw New Exception("エラー:" & cRes)
-        End If
 
-        '宛先メールアドレス
-        'sSendToからメールアドレスを取り出す
-        sSendTo = sSendTo.Trim()
-        '(宛先は","区切りで複数可。1件ずつRCPT TOを送る)
-        Dim asTos As New System.Net.Mail.MailAddressCollection()
-        asTos.Add(sSendTo)
-        For Each asTo As System.Net.Mail.MailAddress In asTos
-            cRes = KspStreamWriteAndRead(stm, "RCPT TO:<" & asTo.Address & ">" & vbCrLf, sCSet)
+            'サーバがSTARTTLSを提示したら、認証の前に暗号化通信を開始する
+            If cRes.Contains("STARTTLS") Then
+                cRes = KspStreamWriteAndRead(stm, "STARTTLS" & vbCrLf, sCSet)
+                If Not cRes.StartsWith("2") Then
+                    Throw New Exception("エラー:" & cRes)
+                End If
+
+                stm = New System.Net.Security.SslStream(cTcp.GetStream())
+                stm.AuthenticateAsClient(sSMTPSv)
+
+                '再度EHLO送信
+                cRes = KspStreamWriteAndRead(stm, "EHLO " & hostname & vbCrLf, sCSet)
+                If Not cRes.StartsWith("2") Then
+                    Throw New Exception("エラー:" & cRes)
+                End If
+            End If
+
+            '認証(PLAIN auth)
+            cRes = KspStreamWriteAndRead(stm, "AUTH PLAIN" & vbCrLf, sCSet)
+            If Not cRes.StartsWith("502") Then
+                '"502 " 認証をサポートしていない
+                If Not cRes.StartsWith("3") Then
+                    '"334 " 大丈夫っぽい
+
+                    Throw New Exception("エラー:" & cRes)
+
+                End If
+
+                Dim str As String = sMailSvUser & vbNullChar & _
+                    sMailSvUser & vbNullChar & _
+                    sPASS
+
+                cRes = KspStreamWriteAndRead(stm, KspEnc_Base64_1(str, sCSet) & vbCrLf, sCSet)
+
+                If Not cRes.StartsWith("2") Then
+                    '235 2.7.0 Authentication successful
+                    Throw New Exception("エラー:" & cRes)
+                End If
+            End If
+
+            '送信者メールアドレス
+            'sFromMailAdrからメールアドレスを取り出す
+            sFromMailAdr = sFromMailAdr.Trim()
+            Dim asFrom As New System.Net.Mail.MailAddress(sFromMailAdr)
+            Dim headerFrAdr As String = asFrom.Address
+
+            cRes = KspStreamWriteAndRead(stm, "MAIL FROM:<" & headerFrAdr & ">" & vbCrLf, sCSet)
             If Not cRes.StartsWith("2") Then
                 '成功時:250
                 '失敗時:カレントのまま
                 Throw New Exception("エラー:" & cRes)
             End If
-        Next
 
-        'DATAコマンドを開始(「.\r\n」で終了)
-        cRes = KspStreamWriteAndRead(stm, "DATA" & vbCrLf, sCSet)
-        If Not cRes.StartsWith("2") And Not cRes.StartsWith("3") Then
-            '"3xx"なら次の入力へ
-            Throw New Exception("エラー:" & cRes)
-        End If
+            '宛先メールアドレス
+            'sSendToからメールアドレスを取り出す
+            sSendTo = sSendTo.Trim()
+            '(宛先は","区切りで複数可。1件ずつRCPT TOを送る)
+            Dim asTos As New System.Net.Mail.MailAddressCollection()
+            asTos.Add(sSendTo)
+            For Each asTo As System.Net.Mail.MailAddress In asTos
+                cRes = KspStreamWriteAndRead(stm, "RCPT TO:<" & asTo.Address & ">" & vbCrLf, sCSet)
+                If Not cRes.StartsWith("2") Then
+                    '成功時:250
+                    '失敗時:カレントのまま
+                    Throw New Exception("エラー:" & cRes)
+                End If
+            Next
 
-        'ヘッダ
-        req = ""
-        'sFromMailAdrから表示名を取り出す
-        Dim asFromDispName As New System.Net.Mail.MailAddress(sFromMailAdr)
-        Dim headerFrName As String = asFromDispName.DisplayName
+            'DATAコマンドを開始(「.\r\n」で終了)
+            cRes = KspStreamWriteAndRead(stm, "DATA" & vbCrLf, sCSet)
+            If Not cRes.StartsWith("2") And Not cRes.StartsWith("3") Then
+                '"3xx"なら次の入力へ
+                Throw New Exception("エラー:" & cRes)
+            End If
 
-        req = req & "From: " & KspEnc_Base64_2(headerFrName, sCSet) & _
-                     "<" & headerFrAdr & ">" & vbCrLf
+            'ヘッダ
+            req = ""
+            'sFromMailAdrから表示名を取り出す
+            Dim asFromDispName As New System.Net.Mail.MailAddress(sFromMailAdr)
+            Dim headerFrName As String = asFromDispName.DisplayName
 
-        'sSendToから表示名を取り出す
-        req = req & "To: " & String.Join(", ", asTos.Select(Function(a) KspEnc_Base64_2(a.DisplayName, sCSet) & _
-                     "<" & a.Address & ">")) & vbCrLf
-        req = req & "Subject: " & KspEnc_Base64_2(strSubj, sCSet) & vbCrLf
+            req = req & "From: " & KspEnc_Base64_2(headerFrName, sCSet) & _
+                         "<" & headerFrAdr & ">" & vbCrLf
+
+            'sSendToから表示名を取り出す
+            req = req & "To: " & String.Join(", ", asTos.Select(Function(a) KspEnc_Base64_2(a.DisplayName, sCSet) & _
+                         "<" & a.Address & ">")) & vbCrLf
+            req = req & "Subject: " & KspEnc_Base64_2(strSubj, sCSet) & vbCrLf
 
 
-        'ここはお好みですが、ASCII以外の文字を使用するなら下記は必須っぽい
-        req = req & "MIME-Version: 1.0" & vbCrLf
+            'ここはお好みですが、ASCII以外の文字を使用するなら下記は必須っぽい
+            req = req & "MIME-Version: 1.0" & vbCrLf
 
-        req = req & "Content-Type: text/plain; charset=" & Chr(34) & sCSet & Chr(34) & vbCrLf
+            req = req & "Content-Type: text/plain; charset=" & Chr(34) & sCSet & Chr(34) & vbCrLf
 
-        req = req & "Content-Transfer-Encoding: 7bit" & vbCrLf
-        req = req & vbCrLf
+            req = req & "Content-Transfer-Encoding: 7bit" & vbCrLf
+            req = req & vbCrLf
 
-        '本文
-        req = req & strBody & vbCrLf
+            '本文
+            req = req & strBody & vbCrLf
 
-        '行頭の"."は".."に置換
-        req = req.Replace(vbCrLf & "." & vbCrLf, vbCrLf & ".." & vbCrLf)
-        '「\r\n.\r\n」を追加して送信終了
-        req = req & vbCrLf & "." & vbCrLf
+            '行頭の"."は".."に置換
+            req = req.Replace(vbCrLf & ".", vbCrLf & "..")
+            '「\r\n.\r\n」を追加して送信終了
+            req = req & vbCrLf & "." & vbCrLf
 
-        cRes = KspStreamWriteAndRead(stm, req, sCSet)
-        If Not cRes.StartsWith("2") Then
-            '成功時:250
-            '失敗時:カレントのまま
-            Throw New Exception("エラー:" & cRes)
-        End If
+            cRes = KspStreamWriteAndRead(stm, req, sCSet)
+            If Not cRes.StartsWith("2") Then
+                '成功時:250
+                '失敗時:カレントのまま
+                Throw New Exception("エラー:" & cRes)
+            End If
 
-        cRes = KspStreamWriteAndRead(stm, "QUIT" & vbCrLf, sCSet)
-        If Not cRes.StartsWith("2") Then
-            '221 Closing Channel
-            Throw New Exception("エラー:" & cRes)
-        End If
+            cRes = KspStreamWriteAndRead(stm, "QUIT" & vbCrLf, sCSet)
+            If Not cRes.StartsWith("2") Then
+                '221 Closing Channel
+                Throw New Exception("エラー:" & cRes)
+            End If
+        End Using
 
 
     End Sub
