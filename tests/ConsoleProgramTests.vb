@@ -54,6 +54,8 @@ Public Class HttpGetTests
                 Dim d As String = CopyPrograms("HttpGet.exe")
                 Assert.Equal(0, RunProgram(Path.Combine(d, "HttpGet.exe"), """http://127.0.0.1:" & port & "/news.txt"" ""WORK.TXT"""))
                 Assert.Equal(File.ReadAllText(Path.Combine(www, "news.txt")), File.ReadAllText(Path.Combine(d, "WORK.TXT")))
+                ' A failed download ends with exit code 1.
+                Assert.Equal(1, RunProgram(Path.Combine(d, "HttpGet.exe"), """http://127.0.0.1:" & port & "/none.txt"" ""NONE.TXT"""))
             Finally
                 server.Kill()
             End Try

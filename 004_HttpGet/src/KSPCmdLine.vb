@@ -12,7 +12,7 @@ Module KSPCmdLine
         For Each sCmd In sCmdLine
             i += 1
             ' Arguments past the tenth are still counted but not stored.
-            If (i >= 0) And (i < KSDC_MaxCmdCnt) Then
+            If (i >= 0) And (i <= KSDC_MaxCmdCnt) Then
                 JALDETRO_Cmd(i) = sCmd
             End If
         Next
@@ -27,13 +27,13 @@ Module KSPCmdLine
 
         sExt = ""
         i = sFileName.Length
-        ' Names under five characters give an empty string; "a.txt" gives "TXT".
+        ' Names under five characters give an empty string; "a.txt" gives "TXT", "a.html" "HTML".
         If i < 5 Then
             KSPGetFileExt = sExt
             Exit Function
         End If
 
-        sExt = sFileName.Substring(i - 3, 3).ToUpper()
+        sExt = Mid(sFileName, InStrRev(sFileName, ".") + 1).ToUpper()
         KSPGetFileExt = sExt
     End Function
 End Module

@@ -1,15 +1,17 @@
 Imports System.Net
 
 Module KSPGETHTTP
-    Sub KSPDoGetHttp(sURL As String, sFile As String)
+    ''' <summary>0 when the file was written, -1 when the download failed.</summary>
+    Function KSPDoGetHttp(sURL As String, sFile As String) As Integer
         Dim objWebClient As New WebClient
 
         Try
-            ' Any failure is swallowed, so the caller cannot tell whether the file was written.
             objWebClient.DownloadFile(sURL, sFile)
-            objWebClient.Dispose()
         Catch ex As Exception
-
+            Return -1
+        Finally
+            objWebClient.Dispose()
         End Try
-    End Sub
+        Return 0
+    End Function
 End Module

@@ -1,10 +1,12 @@
 Module ModMain
     ''' <summary>
     ''' HttpGet "URL" "FILE": downloads URL to FILE; a relative FILE lands in the program's folder.
+    ''' Exits 1 when the download failed, else 0.
     ''' </summary>
-    Sub Main()
+    Function Main() As Integer
         If KSPGetCommandLine() >= 2 Then
-            KSPDoGetHttp(JALDETRO_Cmd(1), KSPMakeFullpath(JALDETRO_Cmd(2)))
+            If KSPDoGetHttp(JALDETRO_Cmd(1), KSPMakeFullpath(JALDETRO_Cmd(2))) <> 0 Then Return 1
         End If
-    End Sub
+        Return 0
+    End Function
 End Module

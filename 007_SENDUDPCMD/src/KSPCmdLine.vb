@@ -4,7 +4,7 @@ Module KSPCmdLine
     Public KSD_Cmd(KSDC_MaxCmdCnt) As String
 
     ''' <summary>
-    ''' Same parsing as DoGetCommandLine: index 0 is the program path, indexes 0 to 9 are stored,
+    ''' Same parsing as DoGetCommandLine: index 0 is the program path, indexes 0 to 10 are stored,
     ''' and the count includes dropped arguments.
     ''' </summary>
     Public Function KSPGetCommandLine() As Integer
@@ -15,7 +15,7 @@ Module KSPCmdLine
         sArgs = System.Environment.GetCommandLineArgs()
         For Each sGetCmd In sArgs
             iCnt = iCnt + 1
-            If iCnt >= 0 And iCnt < KSDC_MaxCmdCnt Then
+            If iCnt >= 0 And iCnt <= KSDC_MaxCmdCnt Then
                 KSD_Cmd(iCnt) = sGetCmd
             End If
         Next
@@ -24,8 +24,8 @@ Module KSPCmdLine
     End Function
 
     ''' <summary>
-    ''' Returns the last three characters in upper case, e.g. "a.txt" gives "TXT"; names under five
-    ''' characters give "".
+    ''' Returns what follows the last dot in upper case, e.g. "a.txt" gives "TXT" and "a.html"
+    ''' "HTML"; names under five characters give "".
     ''' </summary>
     Public Function KSPGetFileExt(ByVal sFileName As String) As String
         Dim sRtn As String
@@ -37,7 +37,7 @@ Module KSPCmdLine
             KSPGetFileExt = sRtn
             Exit Function
         End If
-        sExt = sFileName.Substring(iLen - 3, 3).ToUpper
+        sExt = Mid(sFileName, InStrRev(sFileName, ".") + 1).ToUpper
         KSPGetFileExt = sExt
     End Function
 

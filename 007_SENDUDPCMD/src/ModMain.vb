@@ -64,6 +64,11 @@ Module ModMain
 
             KSPUDP_Close()
         Catch ex As Exception
+            ' A failed send or a device number past Integer's range ends with the error and exit
+            ' code 1.
+            Console.Error.WriteLine(ex.Message)
+            KSPUDP_Close()
+            Environment.Exit(1)
         End Try
         End
     End Sub
@@ -95,8 +100,8 @@ Module ModMain
         sArgs = System.Environment.GetCommandLineArgs()
         For Each sGetCmd In sArgs
             iCnt = iCnt + 1
-            ' Only indexes 0 to 9 are stored, but every argument is counted.
-            If iCnt >= 0 And iCnt < GC_MaxCmdCnt Then
+            ' Only indexes 0 to 10 are stored, but every argument is counted.
+            If iCnt >= 0 And iCnt <= GC_MaxCmdCnt Then
                 G_Cmd(iCnt) = sGetCmd
             End If
         Next
