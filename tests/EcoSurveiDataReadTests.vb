@@ -5,12 +5,13 @@ Imports EcoSurveiDataRead
 ''' <summary>The device stand-in on 127.0.0.1 at a free port; Requests() lists what it was asked.</summary>
 Public Class DeviceStandIn
     Implements IDisposable
-    Public ReadOnly Port As Integer = FreePort()
+    Public ReadOnly Port As Integer
     Private ReadOnly Proc As Process
     Private ReadOnly Lines As New List(Of String)
 
-    Public Sub New()
-        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(BinDir, "BeLinksDevice.exe") & """ " & Port)
+    Public Sub New(Optional ByVal port As Integer = 0)
+        Me.Port = If(port = 0, FreePort(), port)
+        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(BinDir, "BeLinksDevice.exe") & """ " & Me.Port)
         psi.UseShellExecute = False
         psi.RedirectStandardOutput = True
         Proc = Process.Start(psi)
@@ -63,6 +64,41 @@ Public Class DevicePollingTests
                 File.Delete(ini)
             End Try
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub AReconnectThatFailsIsTriedAgain()
+        Dim ini As String = Path.Combine(BinDir, "PROTOCOL.INI")
+        Directory.CreateDirectory(Path.Combine(BinDir, "LOG"))
+        Dim logs As Func(Of Integer) = Function() Directory.GetFiles(Path.Combine(BinDir, "LOG")).Sum(Function(l) Text.RegularExpressions.Regex.Matches(File.ReadAllText(l), "DoTCPOpen").Count)
+        Dim waitOnForm As Func(Of Func(Of Boolean), Boolean) = Function(c)
+                                                              Dim sw As Stopwatch = Stopwatch.StartNew()
+                                                              Do Until c() Or sw.ElapsedMilliseconds > 20000
+                                                                  KSPBAS1.KSPSleep(100)
+                                                              Loop
+                                                              Return c()
+                                                          End Function
+        Dim first As New DeviceStandIn()
+        File.WriteAllText(ini, "[COMSELECT]" & vbCrLf & "COM_TCP=1" & vbCrLf & "[TCPIP]" & vbCrLf & "IPADR=127.0.0.1" & vbCrLf & "PORTNO=" & first.Port & vbCrLf)
+        Try
+            Using f As New FrmMain()
+                f.Show()
+                ClickButton(f.BtnRSOpen)
+                Assert.True(waitOnForm(Function() first.Requests().Count > 0))
+                ' A system event every 0.1 s: the reconnect wait of 30 events takes 3 s.
+                f.tmrSystem.Interval = 100
+                Dim n As Integer = logs()
+                first.Dispose()
+                ' With the device gone the link breaks, and the reconnect after it fails.
+                Assert.True(waitOnForm(Function() logs() > n))
+                Using second As New DeviceStandIn(first.Port)
+                    Assert.True(waitOnForm(Function() second.Requests().Count > 0))
+                End Using
+                f.Close()
+            End Using
+        Finally
+            File.Delete(ini)
+        End Try
     End Sub
 End Class
 

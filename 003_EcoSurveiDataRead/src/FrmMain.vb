@@ -543,8 +543,8 @@ Public Class FrmMain
         '######################################################################
         If Loc_TCPOPEN_REQUESTFlag > 0 Then
             ' Reconnect countdown, one step per system event of about 1 s. It is set to
-            ' C_TCPOPENREQ_CNT after a TCP read or write error, so the reopen comes about 30 s
-            ' later. BtnRSClose clears it to cancel a pending reopen.
+            ' C_TCPOPENREQ_CNT after a TCP read or write error or a failed open, so the reopen
+            ' comes about 30 s later. BtnRSClose clears it to cancel a pending reopen.
             Loc_TCPOPEN_REQUESTFlag -= 1
             If Loc_TCPOPEN_REQUESTFlag < 1 Then
                 DoTCPOpen()
@@ -1091,8 +1091,8 @@ Public Class FrmMain
             ' A new TcpClient is made on every open, and the fields always hold the latest one.
             objTcpClient = New System.Net.Sockets.TcpClient
             ' Connect is synchronous and blocks the UI thread until it connects or fails. On
-            ' failure only a log line is written and G_TCPOpenFlag stays 0, so the next DoSendTCP
-            ' tries again.
+            ' failure the client is closed, G_TCPOpenFlag stays 0 and another open is scheduled
+            ' C_TCPOPENREQ_CNT system events later; a queued command's DoSendTCP may try sooner.
             objTcpClient.Connect(G_SendIP, G_SendPortNo)
 
             objNetStream = objTcpClient.GetStream
@@ -1108,6 +1108,8 @@ Public Class FrmMain
             tmrTCP.Enabled = True
         Catch ex As Exception
             KSPWrite_Logging(G_MyLOGLevelNow, 2, "ERR:frmMain.DoTCPOpen:" & ex.Message)
+            objTcpClient.Close()
+            Loc_TCPOPEN_REQUESTFlag = C_TCPOPENREQ_CNT
         End Try
 
     End Sub
