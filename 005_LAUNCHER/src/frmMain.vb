@@ -375,6 +375,7 @@ Public Class frmMain
             End If
 
             '-- End process clear ---
+            G_pROC(L_JobNo).Dispose()
             G_pROC(L_JobNo) = Nothing
 
             '**** LAUNCH処理 ****
