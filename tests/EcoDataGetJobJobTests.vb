@@ -66,6 +66,13 @@ Public Class EcoJobTests
             Assert.Equal("", KSPBAS1.KSPDoGetIniString("EVENT", "EVENT0003", "x", f))
             Assert.False(File.Exists(mark))
             Assert.Equal(1, ModOsirase.DoGetEventNoForNewReg())
+            ' A body with commas reads back whole after a save.
+            Dim ev As ModOsirase.T_EVENT = ModOsirase.G_Event(2)
+            ev.intSENTFLAG = 1
+            ev.strEVENTBODY = "会議,延期"
+            ModOsirase.DoSaveEventInf1(ev)
+            ModOsirase.DoReadEventInf()
+            Assert.Equal("会議,延期|", ModOsirase.G_Event(2).strEVENTBODY & "|" & ModOsirase.G_Event(2).strJob)
         Finally
             File.Delete(f)
         End Try

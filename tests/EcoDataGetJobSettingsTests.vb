@@ -76,6 +76,11 @@ Public Class EcoSettingsFormTests
             f.txtTimeH.Text = "*"
             f.txtTimeM.Text = "30"
             f.cmbJob.Text = "REBOOT"
+            ' Month 0 is refused with a message, and nothing is stored.
+            f.txtDateM.Text = "0"
+            Assert.Equal(1, MessageBoxesShownBy(Sub() ClickButton(f.btnSET)))
+            Assert.Equal("", ModScheduleJob.G_ScheduleJob(3).strJob)
+            f.txtDateM.Text = "12"
             ClickButton(f.btnSET)
             ' Choosing another No. shows that slot.
             f.cmbNo.SelectedIndex = 0
@@ -90,6 +95,60 @@ Public Class EcoSettingsFormTests
             Assert.Equal("*/12/24 *:30", ModScheduleJob.DoMakeScheduleDate4Disp(.intYYYY, .intMM, .intDD) & " " & ModScheduleJob.DoMakeScheduleTime4Disp(.intHour, .intMinute))
         End With
         Assert.Equal("", ModScheduleJob.G_ScheduleJob(1).strJob)
+    End Sub
+
+    <Fact>
+    Public Sub JobFormsRefuseAHalfEntryAndClearAnEmptyOne()
+        ModMenuJob.InitMenuJob()
+        ModMenuJob.G_MenuJobTitle(1) = "old"
+        ModMenuJob.G_MenuJob(1) = "/bin/true"
+        Using f As New FrmSetMenuJob()
+            f.Show()
+            f.txtJob.Text = ""
+            ClickButton(f.btnSET)
+            Assert.Equal("old /bin/true", ModMenuJob.G_MenuJobTitle(1) & " " & ModMenuJob.G_MenuJob(1))
+            f.txtTitle.Text = ""
+            ClickButton(f.btnSET)
+            Assert.Equal("", ModMenuJob.G_MenuJobTitle(1) & ModMenuJob.G_MenuJob(1))
+        End Using
+        ModLaunch.DoReadLaunchJobInf()
+        ModLaunch.G_LaunchJobMemo(1) = "old"
+        ModLaunch.G_LaunchJob(1) = "/bin/true"
+        Using f As New FrmSetLauncherJob()
+            f.Show()
+            f.txtJob.Text = ""
+            ClickButton(f.btnSET)
+            Assert.Equal("/bin/true", ModLaunch.G_LaunchJob(1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FtpTestUploadChecksTheTestDateAndChannel()
+        ModDemandWatch.G_NumKOKI = 4
+        ModFTPUpload.G_FTP_RequestFlag = 0
+        Using f As New FrmFTPSet()
+            f.Show()
+            f.txtTESTMM.Text = "13"
+            Assert.Equal(1, MessageBoxesShownBy(Sub() ClickButton(f.btnTESTUpload)))
+            Assert.Equal(0, ModFTPUpload.G_FTP_RequestFlag)
+            f.txtTESTMM.Text = "12"
+            ClickButton(f.btnTESTUpload)
+            Assert.Equal(1, ModFTPUpload.G_FTP_RequestFlag)
+        End Using
+        ModFTPUpload.G_FTP_RequestFlag = 0
+    End Sub
+
+    <Fact>
+    Public Sub ClearingAFormTakesEveryKindOfTextBox()
+        Using p As New Windows.Forms.Panel(), m As New Windows.Forms.MaskedTextBox() With {.Text = "12"}, t As New Windows.Forms.TextBox() With {.Text = "x"}
+            p.Controls.Add(m)
+            p.Controls.Add(t)
+            m.BackColor = Drawing.Color.Red
+            ModTools.subClearAllTextBox(p)
+            ModTools.subWhiteAllTextBox(p)
+            Assert.Equal("", m.Text & t.Text)
+            Assert.Equal(Drawing.Color.White, m.BackColor)
+        End Using
     End Sub
 
     <Fact>

@@ -80,6 +80,24 @@ Module Helpers
         GetType(Windows.Forms.Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>Runs act, closing each message box it shows; returns how many were shown.</summary>
+    Public Function MessageBoxesShownBy(ByVal act As Action) As Integer
+        Dim n As Integer = 0
+        Using t As New Windows.Forms.Timer With {.Interval = 200}
+            AddHandler t.Tick, Sub()
+                                   For Each f As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToArray()
+                                       If f.GetType().Name = "MessageBoxForm" Then
+                                           f.Close()
+                                           n += 1
+                                       End If
+                                   Next
+                               End Sub
+            t.Start()
+            act()
+        End Using
+        Return n
+    End Function
+
     ''' <summary>A shell script that writes its name into mark.</summary>
     Public Sub MakeScript(ByVal f As String, ByVal mark As String)
         File.WriteAllText(f, "#!/bin/sh" & vbLf & "echo ran > '" & mark & "'" & vbLf)

@@ -115,6 +115,7 @@ Public Class FrmDispSet
         DoDisp1WithNewLine(strWork)
 
         strWork = "通信基本パラメータ"
+        DoDisp1(strWork)
         ' Integer division drops the remainder, e.g. a count of 35 shows 3.
         intTo = G_Recv_TimeOut_Cnt \ 10
         strWork = "タイムアウト時間：" & intTo.ToString()

@@ -76,9 +76,10 @@ Public Class FrmFTPSet
         Dim WRK_Int As Integer
 
         ' Val reads only the leading number, and CInt rounds to the nearest integer. For example,
-        ' "12ab" gives 12, an empty box gives 0, and "7.6" gives 8.
-        Loc_AutoHour = CInt(Val(txtHour.Text.Trim))
-        Loc_AutoMinu = CInt(Val(txtMinute.Text.Trim))
+        ' "12ab" gives 12, an empty box gives 0, and "7.6" gives 8. A number past the range is
+        ' first cut to -1 or 99, so a long digit string fails the check below instead of CInt.
+        Loc_AutoHour = CInt(Math.Min(Math.Max(Val(txtHour.Text.Trim), -1), 99))
+        Loc_AutoMinu = CInt(Math.Min(Math.Max(Val(txtMinute.Text.Trim), -1), 99))
         '自動時差ない場合は 0:0
         If Loc_AutoHour < 0 Or Loc_AutoHour > 23 Then
             ' Returning here before any G_FTP_ value is assigned leaves all stored settings
@@ -278,6 +279,10 @@ Public Class FrmFTPSet
         Dim WRK_Int As Integer
 
         WRK_Int = DoGetScreenData()
+        If WRK_Int <> 0 Then
+            Exit Sub
+        End If
+        WRK_Int = DoGetScreenData2()
         If WRK_Int <> 0 Then
             Exit Sub
         End If

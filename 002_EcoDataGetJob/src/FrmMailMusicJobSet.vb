@@ -12,7 +12,7 @@ Public Class FrmMailMusicJobSet
     ''' </summary>
     Private LocMailMusicJob As T_MAILMUSICJOB
 
-    Private Const C_FILEEXT As String = ".EXE"
+    Private Const C_FILEEXT As String = ".WAV"
     Private Const C_FILTER As String = "MP3|*.MP3|Wavファイル(*.WAV)|*.WAV"
 
 

@@ -213,17 +213,20 @@ Public Class FrmSetLauncherJob
     'GET FORM SCREEN
     DoGetScreen()
 
-    '### CHECK INPUT
-    If Loc_Memo.Length < 1 Then
+    '### CHECK INPUT (title and job go together; both empty clears the slot)
+    If Loc_Memo.Length < 1 And Loc_LauncherJob.Length > 0 Then
       txtTitle.Focus()
+      Exit Sub
     End If
 
-    If Loc_LauncherJob.Length < 1 Then
+    If Loc_LauncherJob.Length < 1 And Loc_Memo.Length > 0 Then
       txtJob.Focus()
+      Exit Sub
     End If
 
     If Loc_No < 1 Or Loc_No > 10 Then
       cmbNo.Focus()
+      Exit Sub
     End If
 
     'BUTTON OFF

@@ -134,7 +134,7 @@ Partial Class FrmSetMenuJob
         Me.txtJob.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.txtJob.ImeMode = System.Windows.Forms.ImeMode.[On]
         Me.txtJob.Location = New System.Drawing.Point(70, 77)
-        Me.txtJob.MaxLength = 12
+        Me.txtJob.MaxLength = 260
         Me.txtJob.Name = "txtJob"
         Me.txtJob.Size = New System.Drawing.Size(459, 20)
         Me.txtJob.TabIndex = 10

@@ -128,9 +128,10 @@ Public Class FrmSetMenuJob
 
         Call DoGetScreen()
 
-        If Loc_Title.Length < 1 Then txtTitle.Focus()
-        If Loc_MenuJob.Length < 1 Then txtJob.Focus()
-        If Loc_No < 1 Or Loc_No > 10 Then cmbNo.Focus()
+        ' Title and job go together; both empty clears the slot.
+        If Loc_Title.Length < 1 And Loc_MenuJob.Length > 0 Then txtTitle.Focus() : Exit Sub
+        If Loc_MenuJob.Length < 1 And Loc_Title.Length > 0 Then txtJob.Focus() : Exit Sub
+        If Loc_No < 1 Or Loc_No > 10 Then cmbNo.Focus() : Exit Sub
 
         ' The button stays disabled while the entry is saved and the grid rebuilt, so a second
         ' click cannot start another save.

@@ -379,26 +379,26 @@ Public Class FrmSetScheduleJob
             Return intRtnCd
         End If
 
-        ' Only upper bounds are checked below, so -1 from "*" passes for month, day and hour.
-        If Loc_ScheduleJob.intMM > 12 Then
+        ' -1 from "*" passes for month, day and hour; the minute has no wildcard.
+        If Loc_ScheduleJob.intMM > 12 Or (Loc_ScheduleJob.intMM < 1 And Loc_ScheduleJob.intMM <> -1) Then
             DoInpErrMsg()
             txtDateM.Focus()
             Return intRtnCd
         End If
 
-        If Loc_ScheduleJob.intDD > 31 Then
+        If Loc_ScheduleJob.intDD > 31 Or (Loc_ScheduleJob.intDD < 1 And Loc_ScheduleJob.intDD <> -1) Then
             DoInpErrMsg()
             txtDateD.Focus()
             Return intRtnCd
         End If
 
-        If Loc_ScheduleJob.intHour > 23 Then
+        If Loc_ScheduleJob.intHour > 23 Or Loc_ScheduleJob.intHour < -1 Then
             DoInpErrMsg()
             txtTimeH.Focus()
             Return intRtnCd
         End If
 
-        If Loc_ScheduleJob.intMinute > 59 Then
+        If Loc_ScheduleJob.intMinute > 59 Or Loc_ScheduleJob.intMinute < 0 Then
             DoInpErrMsg()
             txtTimeM.Focus()
             Return intRtnCd

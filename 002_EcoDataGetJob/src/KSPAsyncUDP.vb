@@ -183,9 +183,11 @@ Module KSPAsyncUDP
         Try
             If udpClient IsNot Nothing Then
                 udpClient.Close()
+                udpClient = Nothing
             End If
             If udpClientRecv IsNot Nothing Then
                 udpClientRecv.Close()
+                udpClientRecv = Nothing
             End If
         Catch ex As Exception
 

@@ -65,9 +65,12 @@ Module KSPAUTORUN
                 scCommand.StartInfo.Arguments = " /create /tn doTask /tr " + Chr(34) + "shutdown.exe /h" + Chr(34) + " /sc once /st " + loc_Time
             End If
             scCommand.Start()
+            scCommand.StandardOutput.ReadToEnd()
+            scCommand.WaitForExit()
         Catch ex As Exception
-
+            KSPWrite_Logging(G_MyLOGLevelNow, 2, "ERR:KSPRegSleepTask:" & ex.Message)
         End Try
+        scCommand.Dispose()
 
     End Sub
     '-------------------------------------------------
@@ -82,5 +85,7 @@ Module KSPAUTORUN
         ' KSPRegSleepTask.
         scCommand.StartInfo.Arguments = " /delete /tn doTask /F"
         scCommand.Start()
+        scCommand.WaitForExit()
+        scCommand.Dispose()
     End Sub
 End Module

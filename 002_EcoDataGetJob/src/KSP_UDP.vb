@@ -95,9 +95,9 @@ Module KSP_UDP
         Dim loc_IPAdr As String = strIPAdr + Chr(0)
         loc_SendData = strSendData + Chr(0)
 
-        ' The length is taken from the text without the appended Chr(0). For example, "ABC" is
-        ' passed as a 4-character buffer with length 3.
-        i_Len = strSendData.Length()
+        ' The length is the byte count of the text without the appended Chr(0), in the ANSI code
+        ' page the call marshals to. For example, "ABC" is passed as a 4-byte buffer with length 3.
+        i_Len = System.Text.Encoding.Default.GetByteCount(strSendData)
         ret = KSPDLL_UDPSend(intSocketNo, loc_IPAdr, intPortNo, loc_SendData, i_Len)
 
         Return ret
@@ -128,7 +128,7 @@ Module KSP_UDP
     Public Function KSP_UDPRecv(ByVal intSocketNo As Integer, _
     ByVal strIPAdr As String, _
     ByVal intPortNo As Integer, _
-    ByVal strRecvData As String, _
+    ByRef strRecvData As String, _
     ByVal intMaxLen As Integer) As Integer
 
         Dim ret As Integer

@@ -17,9 +17,10 @@ Module ModDemandEcoViewerParts
         Dim iNumb As Integer
         sFullPath = DoMakeEcoIniFullPath(G_BeLinksFile_ParentFolder)
         sSect = "Ch"
-        G_ChNameCnt = 0
+        G_ChNameCnt = GC_Ch_Max
         ' Keys run Name01..Name99 in section Ch and slot 0 is never filled. The count is the
-        ' number of names before the first empty one, so names after a gap are never read.
+        ' number of names before the first empty one (99 when none is empty), so names after a
+        ' gap are never read.
         For iNumb = 1 To GC_Ch_Max
             sKey = "Name" & Format(iNumb, "00")
             G_ChName(iNumb) = KSPDoGetIniString(sSect, sKey, "", sFullPath)
@@ -43,7 +44,7 @@ Module ModDemandEcoViewerParts
             iRet = KSPDoMakeCascadeDir2MakeFile2(sFullPath)
             If iRet = 0 Then
                 If System.IO.File.Exists(sDefaults) = True Then
-                    System.IO.File.Copy(sDefaults, sFullPath)
+                    System.IO.File.Copy(sDefaults, sFullPath, True)
                 End If
             Else
                 sFullPath = sDefaults

@@ -110,8 +110,9 @@ Module ModFTPUpload
             Return -1
         End If
         ' The three /parameter values fill %1% (host), %2% (user) and %3% (password) in the
-        ' script, so their order must match the open line.
-        sCommand = "/console /script=" & DoQuoteArg(sScriptFullpath) & Space(1) & "/parameter" & Space(1) & DoQuoteArg(sHostname) & Space(1) & DoQuoteArg(sUserID) & Space(1) & DoQuoteArg(sPass)
+        ' script, so their order must match the open line. User and password go into its URL,
+        ' so they are URL-encoded there ("p@ss" becomes "p%40ss").
+        sCommand = "/console /script=" & DoQuoteArg(sScriptFullpath) & Space(1) & "/parameter" & Space(1) & DoQuoteArg(sHostname) & Space(1) & DoQuoteArg(Uri.EscapeDataString(sUserID)) & Space(1) & DoQuoteArg(Uri.EscapeDataString(sPass))
         Call DoExecProc5MULTI(sCmd, sCommand)
         ' The flag is cleared only after the launch call, so the failures above keep the request
         ' pending.
@@ -134,14 +135,14 @@ Module ModFTPUpload
         sFTPUrl = "ftp://" & sHostname & "/" & sRemote
         MsgBox(sFTPUrl)
         Dim wc As WebClient = New WebClient()
-        ' Errors surface only in a message box, and the result is 0 whether or not the upload
-        ' succeeded.
+        ' Errors are shown in a message box and give -1; a finished upload gives 0.
         Try
             wc.Credentials = New NetworkCredential(sUserID, sPass)
             wc.UploadFile(sFTPUrl, sLocalFullPath)
         Catch ex As Exception
             Dim sMsg As String = ex.Message
             MsgBox(sMsg)
+            Return -1
         Finally
             wc.Dispose()
         End Try
@@ -172,21 +173,21 @@ Module ModFTPUpload
         req.UseBinary = False
         req.UsePassive = False
 
-        Dim reqStream As System.IO.Stream = req.GetRequestStream()
-        'アップロードするファイルを開く
-        Dim fs As New System.IO.FileStream(sMsg,
-            System.IO.FileMode.Open, System.IO.FileAccess.Read)
-        Dim buffer(1023) As Byte
-        While True
-            Dim bytesRead As Integer
-            bytesRead = fs.Read(buffer, 0, buffer.Length)
-            If bytesRead = 0 Then
-                Exit While
-            End If
-            reqStream.Write(buffer, 0, bytesRead)
-        End While
-        fs.Close()
-        reqStream.Close()
+        Using reqStream As System.IO.Stream = req.GetRequestStream()
+            'アップロードするファイルを開く
+            Using fs As New System.IO.FileStream(sMsg,
+                System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                Dim buffer(1023) As Byte
+                While True
+                    Dim bytesRead As Integer
+                    bytesRead = fs.Read(buffer, 0, buffer.Length)
+                    If bytesRead = 0 Then
+                        Exit While
+                    End If
+                    reqStream.Write(buffer, 0, bytesRead)
+                End While
+            End Using
+        End Using
 
         Dim res As System.Net.FtpWebResponse
         res = CType(req.GetResponse(), System.Net.FtpWebResponse)
@@ -239,12 +240,14 @@ Module ModFTPUpload
         Try
             response = request.GetResponse()
         Catch e As WebException
+            response = e.Response
             ' A 550 reply (ActionNotTakenFileUnavailable) means the directory is missing, and any
             ' other failure is rethrown to the caller.
             If e.Status = WebExceptionStatus.ProtocolError AndAlso DirectCast(e.Response, FtpWebResponse).StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then Return False
             Throw
         Finally
-            ' Runs on every path, including the early Return False.
+            ' Runs on every path, including the early Return False and the rethrow; on a failure it
+            ' closes the error's response.
             If response IsNot Nothing Then response.Close()
         End Try
         Return True

@@ -109,9 +109,9 @@ Module ModMailMusicJob
 
         strIniFile = G_MyPath & "\" & C_MAILMUSICJOBINF_FILE
         intCnt = 0
-        ' Only intNo is reset here. The string fields keep whatever was stored before.
+        ' Every slot is emptied first, so a job removed from the file is gone from memory too.
         For co = 1 To GC_MailMusicJobMax
-            G_MailMusicJob(co).intNo = -1
+            G_MailMusicJob(co) = New T_MAILMUSICJOB With {.intNo = -1, .strJOBMAILTITLE = "", .strJOBWAVFILE = "", .strSendTo1 = "", .strSendTo2 = "", .strSendTo3 = ""}
         Next
         '#1登録方式　JOB01＝****
         strSec = "MAILMUSICJOB"
@@ -132,8 +132,11 @@ Module ModMailMusicJob
                     .strSendTo1 = KSPBAS1.KspGetField(intPos, strValue)
                     .strSendTo2 = KSPBAS1.KspGetField(intPos, strValue)
                     .strSendTo3 = KSPBAS1.KspGetField(intPos, strValue)
-                    .strJOBMAILTITLE = KSPBAS1.KspGetField(intPos, strValue)
-                    .strJOBWAVFILE = KSPBAS1.KspGetField(intPos, strValue)
+                    ' The title may hold commas, so the sound file is what follows the last one.
+                    Dim intLast As Integer = InStrRev(strValue, ",")
+                    If intLast < intPos Then intLast = Len(strValue) + 1
+                    .strJOBMAILTITLE = Mid(strValue, intPos, intLast - intPos)
+                    .strJOBWAVFILE = Mid(strValue, intLast + 1)
                     '正常データとする
                     If IsValidMailMusicJobData(G_MailMusicJob(co)) >= 0 Then
                         ' Only valid entries get a number, so invalid ones stay -1 and

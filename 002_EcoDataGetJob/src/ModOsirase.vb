@@ -195,8 +195,11 @@ Module ModOsirase
                 .strSendTo2 = KSPBAS1.KspGetField(iChk, sValue)
                 .strSendTo3 = KSPBAS1.KspGetField(iChk, sValue)
                 .strEVENTDATETIME = KSPBAS1.KspGetField(iChk, sValue)
-                .strEVENTBODY = KSPBAS1.KspGetField(iChk, sValue)
-                .strJob = KSPBAS1.KspGetField(iChk, sValue)
+                ' The body may hold commas, so the job is what follows the last one.
+                Dim iLast As Integer = InStrRev(sValue, ",")
+                If iLast < iChk Then iLast = Len(sValue) + 1
+                .strEVENTBODY = Mid(sValue, iChk, iLast - iChk)
+                .strJob = Mid(sValue, iLast + 1)
 
                 If .intSENTFLAG = 1 Then
                     If .intYYYY = intYYYY Then

@@ -84,7 +84,8 @@ Module ModShutdown
         psi.FileName = "shutdown.exe"
         psi.Arguments = "-s"
         psi.CreateNoWindow = True
-        Dim p As System.Diagnostics.Process = System.Diagnostics.Process.Start(psi)
+        Using p As System.Diagnostics.Process = System.Diagnostics.Process.Start(psi)
+        End Using
 
     End Sub
 End Module

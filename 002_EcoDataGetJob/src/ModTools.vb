@@ -442,7 +442,7 @@ Module ModTools
         ' unchanged.
         For Each Ctrls As Control In ctrl.Controls
             If Ctrls.GetType.ToString.IndexOf("TextBox") >= 0 Then
-                DirectCast(Ctrls, TextBox).Text = ""
+                DirectCast(Ctrls, TextBoxBase).Text = ""
             End If
             If Ctrls.GetType.ToString.IndexOf("Panel") >= 0 Then
                 subClearAllTextBox(Ctrls)
@@ -465,7 +465,7 @@ Module ModTools
         ' substrings, and only Panel and GroupBox are searched recursively.
         For Each Ctrls As Control In ctrl.Controls
             If Ctrls.GetType.ToString.IndexOf("TextBox") >= 0 Then
-                DirectCast(Ctrls, TextBox).BackColor = System.Drawing.Color.White
+                DirectCast(Ctrls, TextBoxBase).BackColor = System.Drawing.Color.White
             End If
             If Ctrls.GetType.ToString.IndexOf("Panel") >= 0 Then
                 subWhiteAllTextBox(Ctrls)

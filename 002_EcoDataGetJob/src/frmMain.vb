@@ -59,8 +59,8 @@ Public Class frmMain
 
         ' Puts the panel at the bottom-right of the primary screen's working area, so it must run
         ' after DoSetSize has set the final size.
-        Me.Left = Screen.PrimaryScreen.WorkingArea.Width - Me.Width
-        Me.Top = Screen.PrimaryScreen.WorkingArea.Height - Me.Height
+        Me.Left = Screen.PrimaryScreen.WorkingArea.Right - Me.Width
+        Me.Top = Screen.PrimaryScreen.WorkingArea.Bottom - Me.Height
 
         Form_X = Me.Left
         Form_Y = Me.Top
@@ -77,9 +77,11 @@ Public Class frmMain
 
     ''' <summary>
     ''' A missing or unreadable image file is ignored and the current background image stays.
-    ''' Image.FromFile keeps the file locked while the image is in use.
+    ''' Image.FromFile keeps the file locked while the image is in use, so a replaced image is
+    ''' disposed.
     ''' </summary>
     Private Sub DoSetBackImage()
+        Dim oldImage As Image = Me.BackgroundImage
         Try
             Select Case G_MYSCREENTYPE
                 Case 2
@@ -94,6 +96,7 @@ Public Class frmMain
             End Select
         Catch ex As Exception
         End Try
+        If oldImage IsNot Nothing AndAlso oldImage IsNot Me.BackgroundImage Then oldImage.Dispose()
     End Sub
 
     Private Sub subSetColor()
