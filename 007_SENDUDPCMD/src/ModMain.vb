@@ -85,9 +85,7 @@ Module ModMain
                 KSPUDP_Send(sCMD, sSendIP)
             End If
         Else
-            Dim strIP As String
-            strIP = "localhost"
-            KSPUDP_Send(sCMD, strIP)
+            KSPUDP_Send(sCMD, "localhost")
         End If
     End Sub
 
