@@ -1,8 +1,8 @@
 Module KSPCmdLine
-    Public JALDETRO_CmdCnt As Integer
+    Public KSD_CmdCnt As Integer
     Public Const KSDC_MaxCmdCnt As Integer = 10
 
-    Public JALDETRO_Cmd(KSDC_MaxCmdCnt) As String
+    Public KSD_Cmd(KSDC_MaxCmdCnt) As String
 
     Function KSPGetCommandLine() As Integer
         Dim sCmdLine() As String, sCmd As String, i As Integer
@@ -13,12 +13,12 @@ Module KSPCmdLine
             i += 1
             ' Arguments past the tenth are still counted but not stored.
             If (i >= 0) And (i <= KSDC_MaxCmdCnt) Then
-                JALDETRO_Cmd(i) = sCmd
+                KSD_Cmd(i) = sCmd
             End If
         Next
 
         ' Index 0 is the program path, so this counts only user arguments: "prog a b" gives 2.
-        JALDETRO_CmdCnt = i
+        KSD_CmdCnt = i
         KSPGetCommandLine = i
     End Function
 

@@ -5,7 +5,7 @@ Module ModMain
     ''' </summary>
     Function Main() As Integer
         If KSPGetCommandLine() >= 2 Then
-            If KSPDoGetHttp(JALDETRO_Cmd(1), KSPMakeFullpath(JALDETRO_Cmd(2))) <> 0 Then Return 1
+            If KSPDoGetHttp(KSD_Cmd(1), KSPMakeFullpath(KSD_Cmd(2))) <> 0 Then Return 1
         End If
         Return 0
     End Function

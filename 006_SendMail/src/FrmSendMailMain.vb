@@ -57,9 +57,9 @@ Public Class FrmSendMailMain
                 GoTo DoGetPar
             End If
 
-            If iRet > 0 Then sPar1 = JALDETRO_Cmd(1)
-            sPar1 = JALDETRO_Cmd(1)
-            If iRet > 1 Then sPar2 = JALDETRO_Cmd(2)
+            If iRet > 0 Then sPar1 = KSD_Cmd(1)
+            sPar1 = KSD_Cmd(1)
+            If iRet > 1 Then sPar2 = KSD_Cmd(2)
         Catch ex As Exception
 
         End Try
