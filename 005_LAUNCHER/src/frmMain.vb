@@ -354,7 +354,7 @@ Public Class frmMain
         Dim L_JobNo As Integer
 
         '**** 設定されているJOBすべてをLAUNCHする ****
-        For L_JobNo = 1 To 10
+        For L_JobNo = 1 To GC_LAUNCHJOBMAX
 
             '--- JOBなし？ ---
             If G_LaunchJob(L_JobNo) = "" Then
