@@ -5,8 +5,8 @@ Public Class FrmSendMailMain
     Private Loc_Subj As String
 
 
-    Private Const C_CODYCnt As Integer = 10
-    Private Loc_BodySub(C_CODYCnt) As String
+    Private Const C_BODYCnt As Integer = 10
+    Private Loc_BodySub(C_BODYCnt) As String
     Private Loc_Body As String
 
 
@@ -58,7 +58,6 @@ Public Class FrmSendMailMain
             End If
 
             If iRet > 0 Then sPar1 = KSD_Cmd(1)
-            sPar1 = KSD_Cmd(1)
             If iRet > 1 Then sPar2 = KSD_Cmd(2)
         Catch ex As Exception
 
@@ -162,7 +161,7 @@ DoGetPar:
 
 
             j = j + 1
-        Loop Until j > C_CODYCnt
+        Loop Until j > C_BODYCnt
 
 
         ' A missing recipient or subject makes Load end without sending.
@@ -179,7 +178,7 @@ DoGetPar:
 
     ' ＩＮＩファイルより取得
     Private Sub DoGetSENDPAR(sFile As String)
-        Dim sINIA As String = ""    ' ｉｎｉファイル格納
+        Dim sIniFile As String = ""    ' ｉｎｉファイル格納
 
         Dim i As Integer        ' ｉｎｔ型
 
@@ -192,18 +191,18 @@ DoGetPar:
         ' A drive letter such as "C:" or a leading "/" marks a full path; any other name is taken
         ' relative to G_MyPath.
         If sFile.Substring(1, 1) = ":" Or sFile.StartsWith("/") Then
-            sINIA = sFile
+            sIniFile = sFile
         Else
-            sINIA = G_MyPath & "\" & sFile
+            sIniFile = G_MyPath & "\" & sFile
         End If
 
-        Const C_KSPN As String = "SENDMAIL"
+        Const C_SECTION As String = "SENDMAIL"
 
-        Loc_SendTo = KSPDoGetIniString(C_KSPN, "SENDTO", "", sINIA)
-        Loc_Subj = KSPDoGetIniString(C_KSPN, "SUBJECT", "", sINIA)
+        Loc_SendTo = KSPDoGetIniString(C_SECTION, "SENDTO", "", sIniFile)
+        Loc_Subj = KSPDoGetIniString(C_SECTION, "SUBJECT", "", sIniFile)
 
-        For i = 1 To C_CODYCnt
-            Loc_BodySub(i) = KSPDoGetIniString(C_KSPN, "BODY" & i.ToString("00"), "", sINIA)
+        For i = 1 To C_BODYCnt
+            Loc_BodySub(i) = KSPDoGetIniString(C_SECTION, "BODY" & i.ToString("00"), "", sIniFile)
             If Loc_BodySub(i).Length > 0 Then
                 ' Each non-empty line gets a line break before it, so BODY01="a" and BODY03="b"
                 ' give CrLf a CrLf b.
@@ -223,7 +222,7 @@ DoGetPar:
 
         Dim i As Integer
 
-        For i = 1 To C_CODYCnt
+        For i = 1 To C_BODYCnt
             Loc_BodySub(i) = ""
         Next i
 

@@ -147,7 +147,7 @@ Module ModMAIL
                     sMailSvUser & vbNullChar & _
                     sPASS
 
-                cRes = KspStreamWriteAndRead(stm, KspEnc_Base64_1(str, sCSet) & vbCrLf, sCSet)
+                cRes = KspStreamWriteAndRead(stm, KspEnc_Base64(str, sCSet) & vbCrLf, sCSet)
 
                 If Not cRes.StartsWith("2") Then
                     '235 2.7.0 Authentication successful
@@ -193,16 +193,15 @@ Module ModMAIL
             'ヘッダ
             Dim req As String = ""
             'sFromMailAdrから表示名を取り出す
-            Dim asFromDispName As New System.Net.Mail.MailAddress(sFromMailAdr)
-            Dim headerFrName As String = asFromDispName.DisplayName
+            Dim headerFrName As String = asFrom.DisplayName
 
-            req = req & "From: " & KspEnc_Base64_2(headerFrName, sCSet) & _
+            req = req & "From: " & KspEnc_Base64Header(headerFrName, sCSet) & _
                          "<" & headerFrAdr & ">" & vbCrLf
 
             'sSendToから表示名を取り出す
-            req = req & "To: " & String.Join(", ", asTos.Select(Function(a) KspEnc_Base64_2(a.DisplayName, sCSet) & _
+            req = req & "To: " & String.Join(", ", asTos.Select(Function(a) KspEnc_Base64Header(a.DisplayName, sCSet) & _
                          "<" & a.Address & ">")) & vbCrLf
-            req = req & "Subject: " & KspEnc_Base64_2(strSubj, sCSet) & vbCrLf
+            req = req & "Subject: " & KspEnc_Base64Header(strSubj, sCSet) & vbCrLf
 
 
             'ここはお好みですが、ASCII以外の文字を使用するなら下記は必須っぽい
@@ -308,7 +307,7 @@ Module ModMAIL
                     sMailSvUser & vbNullChar & _
                     sPASS
 
-                cRes = KspStreamWriteAndRead(stm, KspEnc_Base64_1(str, sCSet) & vbCrLf, sCSet)
+                cRes = KspStreamWriteAndRead(stm, KspEnc_Base64(str, sCSet) & vbCrLf, sCSet)
 
                 If Not cRes.StartsWith("2") Then
                     '235 2.7.0 Authentication successful
@@ -354,16 +353,15 @@ Module ModMAIL
             'ヘッダ
             req = ""
             'sFromMailAdrから表示名を取り出す
-            Dim asFromDispName As New System.Net.Mail.MailAddress(sFromMailAdr)
-            Dim headerFrName As String = asFromDispName.DisplayName
+            Dim headerFrName As String = asFrom.DisplayName
 
-            req = req & "From: " & KspEnc_Base64_2(headerFrName, sCSet) & _
+            req = req & "From: " & KspEnc_Base64Header(headerFrName, sCSet) & _
                          "<" & headerFrAdr & ">" & vbCrLf
 
             'sSendToから表示名を取り出す
-            req = req & "To: " & String.Join(", ", asTos.Select(Function(a) KspEnc_Base64_2(a.DisplayName, sCSet) & _
+            req = req & "To: " & String.Join(", ", asTos.Select(Function(a) KspEnc_Base64Header(a.DisplayName, sCSet) & _
                          "<" & a.Address & ">")) & vbCrLf
-            req = req & "Subject: " & KspEnc_Base64_2(strSubj, sCSet) & vbCrLf
+            req = req & "Subject: " & KspEnc_Base64Header(strSubj, sCSet) & vbCrLf
 
 
             'ここはお好みですが、ASCII以外の文字を使用するなら下記は必須っぽい
@@ -484,7 +482,7 @@ Module ModMAIL
                     sMailSvUser & vbNullChar & _
                     sPASS
 
-                cRes = KspStreamWriteAndRead(stm, KspEnc_Base64_1(str, sCSet) & vbCrLf, sCSet)
+                cRes = KspStreamWriteAndRead(stm, KspEnc_Base64(str, sCSet) & vbCrLf, sCSet)
 
                 If Not cRes.StartsWith("2") Then
                     '235 2.7.0 Authentication successful
@@ -530,16 +528,15 @@ Module ModMAIL
             'ヘッダ
             req = ""
             'sFromMailAdrから表示名を取り出す
-            Dim asFromDispName As New System.Net.Mail.MailAddress(sFromMailAdr)
-            Dim headerFrName As String = asFromDispName.DisplayName
+            Dim headerFrName As String = asFrom.DisplayName
 
-            req = req & "From: " & KspEnc_Base64_2(headerFrName, sCSet) & _
+            req = req & "From: " & KspEnc_Base64Header(headerFrName, sCSet) & _
                          "<" & headerFrAdr & ">" & vbCrLf
 
             'sSendToから表示名を取り出す
-            req = req & "To: " & String.Join(", ", asTos.Select(Function(a) KspEnc_Base64_2(a.DisplayName, sCSet) & _
+            req = req & "To: " & String.Join(", ", asTos.Select(Function(a) KspEnc_Base64Header(a.DisplayName, sCSet) & _
                          "<" & a.Address & ">")) & vbCrLf
-            req = req & "Subject: " & KspEnc_Base64_2(strSubj, sCSet) & vbCrLf
+            req = req & "Subject: " & KspEnc_Base64Header(strSubj, sCSet) & vbCrLf
 
 
             'ここはお好みですが、ASCII以外の文字を使用するなら下記は必須っぽい
@@ -663,7 +660,7 @@ Module ModMAIL
 
     End Function
 
-    Public Function KspEnc_Base64_1(ByVal str As String, ByVal cst As String) As String
+    Public Function KspEnc_Base64(ByVal str As String, ByVal cst As String) As String
         If str = "" Then
             Return ""
         End If
@@ -673,7 +670,7 @@ Module ModMAIL
 
     End Function
 
-    Public Function KspEnc_Base64_2(ByVal str As String, ByVal cst As String) As String
+    Public Function KspEnc_Base64Header(ByVal str As String, ByVal cst As String) As String
         If str = "" Then
             Return ""
         End If
