@@ -72,11 +72,9 @@ Module Main
         Dim IniAppName As String
         IniAppName = KSPBAS1.KSPMyAppDir() + "\DOASADMIN.INI"
         Dim DoSection As String
-        Dim DoKey As String
         DoSection = "SYSTEM"
-        DoKey = KSPBAS1.KSPDoGetIniString(DoSection, "EXE", "", IniAppName)
 
-        Return DoKey
+        Return KSPBAS1.KSPDoGetIniString(DoSection, "EXE", "", IniAppName)
     End Function
 
 End Module
