@@ -1084,8 +1084,6 @@ Public Class FrmMain
     Private Sub DoTCPOpen()
         DoDispText("TCP Open")
 
-        G_SendIP = G_SendIP
-
         '### TCPopen
         Try
             ' A new TcpClient is made on every open, and the fields always hold the latest one.
