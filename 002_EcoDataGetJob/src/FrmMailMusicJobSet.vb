@@ -164,7 +164,7 @@ NEXT_LOOP:
 
     End Sub
 
-    Private Sub frmSetting_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmMailMusicJobSet_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         KSPBAS1.KSPCenterForm(Me)
 

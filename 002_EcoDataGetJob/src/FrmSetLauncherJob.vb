@@ -104,7 +104,7 @@ Public Class FrmSetLauncherJob
 #End Region
 
 #Region "SCREEN EVENT"
-  Private Sub FrmSetMenuJob_CausesValidationChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.CausesValidationChanged
+  Private Sub FrmSetLauncherJob_CausesValidationChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.CausesValidationChanged
     '######################################
     '#    フォームロード後の初めての表示完了時に発生
     '######################################
@@ -116,7 +116,7 @@ Public Class FrmSetLauncherJob
 
   End Sub
 
-  Private Sub FrmSetMenuJob_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+  Private Sub FrmSetLauncherJob_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     '######################################
     '#    フォームロード時
     '######################################

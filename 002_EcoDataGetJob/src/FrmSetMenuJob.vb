@@ -209,12 +209,12 @@ Public Class FrmSetMenuJob
 
         '実行モジュールの格納場所を初期位置とする
         Dim initialDirectory As String = KSPMyAppDir()    '実行ファイル格納場所（初期位置）
-        Dim initalFile As String = ""           '指定無し
+        Dim initialFile As String = ""           '指定無し
         Dim extSbj As String = C_FILEEXT        '拡張子
         Dim filterSpec As String = C_FILTER     'フィルター
 
         'コモンダイアログ
-        allfilepath = DoShowOpenDialog(initialDirectory, initalFile, extSbj, filterSpec)
+        allfilepath = DoShowOpenDialog(initialDirectory, initialFile, extSbj, filterSpec)
 
         '元の場所へ戻す
         System.Environment.CurrentDirectory = Loc_Dir

@@ -45,7 +45,7 @@ Module KSP_UDP
     ''' The address and port are recorded only by a successful KSP_UDPOpen, and KSP_UDPClose resets
     ''' them to "" and -1.
     ''' </summary>
-    Public G_KSUDP_PortNo As Integer = -1
+    Public G_KSPUDP_PortNo As Integer = -1
     '-------------------------------------------------
     ' NAME    :KSP_UDPOpen
     ' ROLE    :ソケットのオープン
@@ -60,7 +60,7 @@ Module KSP_UDP
         ' port unchanged, and the value is returned as is.
         If ret > 0 Then
             G_KSPUDP_IPAddress = strIP
-            G_KSUDP_PortNo = intPortNo
+            G_KSPUDP_PortNo = intPortNo
         End If
         Return ret
 
@@ -75,7 +75,7 @@ Module KSP_UDP
         ' The stored endpoint is cleared whichever socket number is passed, before the native
         ' close runs.
         G_KSPUDP_IPAddress = ""
-        G_KSUDP_PortNo = -1
+        G_KSPUDP_PortNo = -1
         KSPDLL_UDPClose(intSocketNo)
 
     End Sub

@@ -87,7 +87,7 @@ Module ModDemandWatch
     Public G_KEIHOUENDMM As Integer = 0
 
 
-    Public Sub DoInitDemandWath()
+    Public Sub DoInitDemandWatch()
         Call DoReadMailBaseInf()
         Call DoInitMailDefault2()
         Call DoInitALARMOPTIONDefault()
@@ -160,7 +160,7 @@ Module ModDemandWatch
     End Sub
     Public Function DoShowOpenDialog(ByVal sDefaultDir As String, ByVal sDefaultFileName As String, ByVal SExtName As String,
                                       ByVal sDefaultFilter As String) As String
-        Dim ffReturn As String = ""
+        Dim sReturn As String = ""
         Dim PreDir As String
         Dim ofRead As System.Windows.Forms.OpenFileDialog
         PreDir = KSPGetCurrentDir()
@@ -178,18 +178,18 @@ Module ModDemandWatch
         Call KSpSetCurrentDir(PreDir)
         ' Cancel returns "", which callers can test for.
         If ofRead.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            ffReturn = ofRead.FileName
+            sReturn = ofRead.FileName
         Else
-            ffReturn = ""
+            sReturn = ""
         End If
-        DoShowOpenDialog = ffReturn
+        DoShowOpenDialog = sReturn
     End Function
     Public Function DoShowSaveDialog(ByVal sDefaultDir As String, ByVal sDefaultFileName As String, ByVal SExtName As String,
                                       ByVal sDefaultFilter As String) As String
-        Dim ffReturn As String
+        Dim sReturn As String
         Dim PreDir As String
         Dim sfDefault As String
-        ffReturn = ""
+        sReturn = ""
         PreDir = KSPGetCurrentDir()
         Dim sfWrite As System.Windows.Forms.SaveFileDialog
 
@@ -204,12 +204,12 @@ Module ModDemandWatch
         sfWrite.CheckPathExists = True
 
         If sfWrite.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            ffReturn = sfWrite.FileName
+            sReturn = sfWrite.FileName
         Else
-            ffReturn = ""
+            sReturn = ""
         End If
 
         Call KSpSetCurrentDir(PreDir)
-        DoShowSaveDialog = ffReturn
+        DoShowSaveDialog = sReturn
     End Function
 End Module

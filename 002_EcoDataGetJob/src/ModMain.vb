@@ -183,31 +183,31 @@ Module ModMain
     '   前メニューは表示したまま
     '   制約：最前面の子ウィンドウ　
     Public Function DoShowSubForm(ByVal frm1 As System.Windows.Forms.Form) As Integer
-        Dim RetKun As Integer
-        RetKun = 0
-        RetKun = DoFormModal(frm1)
-        Return RetKun
+        Dim retValue As Integer
+        retValue = 0
+        retValue = DoFormModal(frm1)
+        Return retValue
     End Function
     '   画面制御（サブ画面呼び出し）
     '   前メニューは表示したまま
     '   制約：最前面の子ウィンドウ　
     Public Function DoFormModal(ByVal frm1 As System.Windows.Forms.Form) As Integer
-        Dim RetKun As Integer
-        RetKun = 0
+        Dim retValue As Integer
+        retValue = 0
         ' Disposed after the dialog closes, so callers must pass a new form instance each time.
         ' Always returns 0, not the DialogResult.
         frm1.ShowDialog()
         frm1.Dispose()
-        Return RetKun
+        Return retValue
     End Function
     '   画面制御（モードレス表示）
     '   前メニューは表示したまま
     Public Function DoFormModeless(ByVal frm1 As System.Windows.Forms.Form) As Integer
-        Dim RetKun As Integer
-        RetKun = 0
+        Dim retValue As Integer
+        retValue = 0
         ' Not disposed here; the form's own close handles that.
         frm1.Show()
-        Return RetKun
+        Return retValue
     End Function
 
     ' ----[πDEBUG]------------------------------------------------------------

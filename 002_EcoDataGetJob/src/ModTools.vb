@@ -258,7 +258,7 @@ Module ModTools
     ''' <remarks></remarks>
     ''' --------------------------------------------
     Public Function fncSubstrB(ByVal pstrData As String, ByVal pintStart As Integer, ByVal pintLength As Integer) As String
-        Dim baret As Byte()
+        Dim bytData As Byte()
         Dim enc As Encoding
 
         Try
@@ -269,9 +269,9 @@ Module ModTools
 
             enc = Encoding.GetEncoding("shift-jis")
 
-            baret = enc.GetBytes(strData)
+            bytData = enc.GetBytes(strData)
 
-            Return enc.GetString(baret, pintStart - 1, pintLength)
+            Return enc.GetString(bytData, pintStart - 1, pintLength)
         Catch ex As Exception
             ' Any failure returns "", such as a start below 1.
             Return ""

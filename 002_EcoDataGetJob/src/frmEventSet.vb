@@ -27,7 +27,7 @@ Public Class frmEventSet
             e.Effect = DragDropEffects.None
         End If
     End Sub
-    Private Sub frmSetting_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmEventSet_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         KSPCenterForm(Me)
         subInitDisp()
     End Sub

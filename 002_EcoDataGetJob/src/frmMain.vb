@@ -190,7 +190,7 @@ Public Class frmMain
 
 #Region "Form上ドラッグ処理"
     'FormのMouseDownイベント
-    Private Sub frmOsirase_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, lblDate.MouseDown, lblTime.MouseDown
+    Private Sub frmMain_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, lblDate.MouseDown, lblTime.MouseDown
         ' Holds the mouse offset inside the form (client coordinates). This overwrites the
         ' position stored by subInitDisp.
         Form_X = e.X
@@ -198,7 +198,7 @@ Public Class frmMain
     End Sub
 
     'FormのMouseMoveイベント
-    Private Sub frmOsirase_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, lblDate.MouseMove, lblTime.MouseMove
+    Private Sub frmMain_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, lblDate.MouseMove, lblTime.MouseMove
         'マウスの左ボタンが押されている時のみ移動
         If e.Button = System.Windows.Forms.MouseButtons.Left Then
             Dim r As Rectangle = System.Windows.Forms.Screen.PrimaryScreen.Bounds
@@ -208,7 +208,7 @@ Public Class frmMain
         End If
     End Sub
 
-    Private Sub frmOsirase_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick, lblDate.DoubleClick
+    Private Sub frmMain_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick, lblDate.DoubleClick
         subDispSetList()
     End Sub
 #End Region
@@ -370,7 +370,7 @@ Public Class frmMain
     End Sub
 
 
-    Private Sub frmOsirase_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmMain_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
         ' Timers stop first so no event handler starts while UDP and the launched jobs are being
         ' shut down.
@@ -408,7 +408,7 @@ Public Class frmMain
 
         DoInitOshirase()     'お知らせ処理初期化(メニュー処理、ランチャー処理、イベント測定)
         DoInitBeLinksProtocol()
-        DoInitDemandWath()
+        DoInitDemandWatch()
         DoDemandEcoViewerInit()
         DoReadNumKOKI()
         DoReadKOKIExistFlag()
@@ -1037,18 +1037,18 @@ Public Class frmMain
 
     Private Sub subLaunchJobSet()
         'ランチャー登録・設定
-        Dim subMenuJobSet As FrmSetLauncherJob
-        subMenuJobSet = New FrmSetLauncherJob()
-        subMenuJobSet.ShowDialog()
-        subMenuJobSet.Dispose()
+        Dim Setting As FrmSetLauncherJob
+        Setting = New FrmSetLauncherJob()
+        Setting.ShowDialog()
+        Setting.Dispose()
     End Sub
 
     Private Sub subScheduleJobSet()
         'スケジュール登録・設定
-        Dim subMenuJobSet As FrmSetScheduleJob
-        subMenuJobSet = New FrmSetScheduleJob()
-        subMenuJobSet.ShowDialog()
-        subMenuJobSet.Dispose()
+        Dim Setting As FrmSetScheduleJob
+        Setting = New FrmSetScheduleJob()
+        Setting.ShowDialog()
+        Setting.Dispose()
     End Sub
 
     Private Sub subBaseTerropInfSetting()

@@ -72,7 +72,7 @@ Public Class FrmMain
         Init(C_Me)
 
         DoInitBeLinksProtocol()
-        DoInitDemandWath()
+        DoInitDemandWatch()
         DoMakeCNTable()
 
         tmrOneTime.Interval = 1000
