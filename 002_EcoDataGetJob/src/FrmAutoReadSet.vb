@@ -82,7 +82,7 @@ Public Class FrmAutoReadSet
             Exit Function
         End If
         ' The sub-unit count must be within 0 to 89.
-        If iNumKOKI < 0 Or iNumKOKI > 89 Then
+        If iNumKOKI < 0 Or iNumKOKI > GC_NumKOKIMax Then
             DoDispErr1()
             Me.txtNumKOKI.Focus()
             Exit Function

@@ -27,7 +27,7 @@ Public Class FrmMailMusicJobSet
 
         ' Ten slots shown as "01" to "10"; combo index i always maps to G_MailMusicJob(i + 1), so
         ' slot 0 of the array is never read here.
-        For intWk1 = 1 To 10
+        For intWk1 = 1 To GC_MailMusicJobMax
             Me.cmbNo.Items.Add(intWk1.ToString("00"))
         Next
 
@@ -70,7 +70,7 @@ Public Class FrmMailMusicJobSet
 
         ' An exception stops the loop, leaving the grid with fewer than ten rows and no message.
         Try
-            For intWk1 = 1 To 10
+            For intWk1 = 1 To GC_MailMusicJobMax
                 Me.DataGridView1.Rows.Add()
                 intRow = Me.DataGridView1.Rows.Count - 1
 

@@ -26,7 +26,7 @@ Public Class FrmMenu
 
         ' Indexes 1 to 10 map one-to-one to btnMenuJob01 to btnMenuJob10, so both arrays must hold
         ' index 10.
-        For i As Integer = 1 To 10
+        For i As Integer = 1 To GC_MENUJOBMAX
             ' A button is enabled only when its title is non-empty and its job string is longer
             ' than 5 characters. And does not short-circuit, so G_MenuJob(i) is read even when the
             ' title is empty.

@@ -19,7 +19,7 @@ Public Class FrmSENDTO
 
         ' Bound 8 gives indices 0 to 8; slot 0 stays unused so index n matches txtSendTo0n and
         ' G_SendTo(n).
-        Dim sSendTo(8) As String
+        Dim sSendTo(GC_SENDTO_MAX) As String
 
         ' 画面入力情報を取得
         sSendTo(1) = txtSendTo01.Text.Trim
@@ -32,7 +32,7 @@ Public Class FrmSENDTO
         sSendTo(8) = txtSendTo08.Text.Trim
 
         Dim intCNT As Integer
-        For intCNT = 1 To 8
+        For intCNT = 1 To GC_SENDTO_MAX
             G_SendTo(intCNT) = sSendTo(intCNT)
         Next
 

@@ -29,7 +29,7 @@ Public Class FrmSetLauncherJob
 
     ' The entries are "01" to "10", so index i-1 is job i and SelectedIndex + 1 gives the job
     ' number.
-    For i = 1 To 10
+    For i = 1 To GC_LAUNCHJOBMAX
       cmbNo.Items.Add(i.ToString("00"))
     Next
 
@@ -67,7 +67,7 @@ Public Class FrmSetLauncherJob
     '######################################
     '#    DISP JOB
     '######################################
-    If intJobNo < 1 Or intJobNo > 10 Then
+    If intJobNo < 1 Or intJobNo > GC_LAUNCHJOBMAX Then
       Exit Sub
     End If
 
@@ -88,7 +88,7 @@ Public Class FrmSetLauncherJob
 
     ' One row per job 1 to 10. Cell indexes follow the designer column order No, memo, job. Users
     ' reordering columns only changes DisplayIndex, so these indexes still match.
-    For i = 1 To 10
+    For i = 1 To GC_LAUNCHJOBMAX
       DataGridView1.Rows.Add()
       ' The grid was cleared first, so the row just added is always the last one.
       intRow = DataGridView1.Rows.Count - 1
@@ -224,7 +224,7 @@ Public Class FrmSetLauncherJob
       Exit Sub
     End If
 
-    If Loc_No < 1 Or Loc_No > 10 Then
+    If Loc_No < 1 Or Loc_No > GC_LAUNCHJOBMAX Then
       cmbNo.Focus()
       Exit Sub
     End If

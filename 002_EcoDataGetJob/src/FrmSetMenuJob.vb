@@ -18,7 +18,7 @@ Public Class FrmSetMenuJob
     Private Sub DoSetScreen()
         cmbNo.Items.Clear()
         Dim lp As Integer
-        For lp = 1 To 10
+        For lp = 1 To GC_MENUJOBMAX
             ' The "00" format gives 01 to 10, matching the No column of the grid.
             cmbNo.Items.Add(lp.ToString("00"))
         Next
@@ -52,7 +52,7 @@ Public Class FrmSetMenuJob
     '-------------------------------------------------------------------------------
     Private Sub DoDispJob(ByVal intJobNo As Integer)
         ' The arrays are read with indices 1 to 10 only.
-        If intJobNo < 1 Or intJobNo > 10 Then Exit Sub
+        If intJobNo < 1 Or intJobNo > GC_MENUJOBMAX Then Exit Sub
         txtTitle.Text = G_MenuJobTitle(Loc_No)
         txtJob.Text = G_MenuJob(Loc_No)
         Return
@@ -67,7 +67,7 @@ Public Class FrmSetMenuJob
         Dim intRow As Integer
         Dim intCol As Integer
 
-        For intLp = 1 To 10
+        For intLp = 1 To GC_MENUJOBMAX
             DataGridView1.Rows.Add()
             ' Rows were cleared first, so the new row is always the last one.
             intRow = DataGridView1.Rows.Count - 1
@@ -131,7 +131,7 @@ Public Class FrmSetMenuJob
         ' Title and job go together; both empty clears the slot.
         If Loc_Title.Length < 1 And Loc_MenuJob.Length > 0 Then txtTitle.Focus() : Exit Sub
         If Loc_MenuJob.Length < 1 And Loc_Title.Length > 0 Then txtJob.Focus() : Exit Sub
-        If Loc_No < 1 Or Loc_No > 10 Then cmbNo.Focus() : Exit Sub
+        If Loc_No < 1 Or Loc_No > GC_MENUJOBMAX Then cmbNo.Focus() : Exit Sub
 
         ' The button stays disabled while the entry is saved and the grid rebuilt, so a second
         ' click cannot start another save.

@@ -15,7 +15,7 @@ Public Class FrmSetScheduleJob
     Private Sub DoSetScreen()
         cmbNo.Items.Clear()
         Dim i As Integer
-        For i = 1 To 10
+        For i = 1 To GC_SCHEDULEJOBMAX
             cmbNo.Items.Add(i.ToString("00"))
         Next
         ' Loc_No must be 1 to 10 here. This selection raises cmbNo.SelectedIndexChanged (and
@@ -78,7 +78,7 @@ Public Class FrmSetScheduleJob
         Dim intNo As Integer
         Dim intR As Integer
         Dim i As Integer
-        For i = 1 To 10
+        For i = 1 To GC_SCHEDULEJOBMAX
             DataGridView1.Rows.Add()
             intR = DataGridView1.Rows.Count - 1
             With G_ScheduleJob(i)
@@ -129,7 +129,7 @@ Public Class FrmSetScheduleJob
     ''' for anything above 10.
     ''' </summary>
     Private Sub DoDispJobInf(intJobNo As Integer)
-        If intJobNo < 1 Or intJobNo > 10 Then
+        If intJobNo < 1 Or intJobNo > GC_SCHEDULEJOBMAX Then
             Exit Sub
         End If
 
@@ -365,7 +365,7 @@ Public Class FrmSetScheduleJob
 
         Dim intRtnCd As Integer
         intRtnCd = -1
-        If Loc_No < 1 Or Loc_No > 10 Then
+        If Loc_No < 1 Or Loc_No > GC_SCHEDULEJOBMAX Then
             DoInpErrMsg()
             cmbNo.Focus()
             Return intRtnCd

@@ -16,10 +16,10 @@ Module ModDemandWatch
     Public G_PowerRate As Double = 0.92
 
     ''' <summary>
-    ''' A bound of 89 gives indices 0..89, matching GC_NumKOKIMax.
+    ''' A bound of GC_NumKOKIMax gives indices 0..89.
     ''' </summary>
-    Public G_KOKI_ExistFlag(89) As Integer
-    Public G_ONDOKOKI_ExistFlag(89) As Integer
+    Public G_KOKI_ExistFlag(GC_NumKOKIMax) As Integer
+    Public G_ONDOKOKI_ExistFlag(GC_NumKOKIMax) As Integer
 
     Public G_LastDayAutoRecv As Integer = 1                 'X営業日
     Public G_LastDayAutoHOUR As Integer = 0

@@ -657,7 +657,7 @@ Module ModOsirase
                     Exit Sub
                 End If
             End If
-        ElseIf intJobNo < 1 Or intJobNo > 10 Then
+        ElseIf intJobNo < 1 Or intJobNo > GC_MENUJOBMAX Then
             Exit Sub
         Else
 

@@ -115,7 +115,7 @@ Module ModSETTEIFileOpe
 
         Dim Col As Integer
 
-        For Col = 1 To 89
+        For Col = 1 To GC_NumKOKIMax
             G_KOKI_ExistFlag(Col) = 1
         Next Col
     End Sub
@@ -195,7 +195,7 @@ Module ModSETTEIFileOpe
 
         Dim Col As Integer
 
-        For Col = 1 To 89
+        For Col = 1 To GC_NumKOKIMax
             G_ONDOKOKI_ExistFlag(Col) = 1
         Next Col
     End Sub
@@ -386,7 +386,7 @@ Module ModSETTEIFileOpe
 
         ' There are always eight recipient slots, keyed ADDRESS01 to ADDRESS08. G_SendTo needs
         ' indexes 1 to 8.
-        For I = 1 To 8
+        For I = 1 To GC_SENDTO_MAX
             Call KSPDoSetIniString(Section, "ADDRESS" & I.ToString("00"), G_SendTo(I), INIFILENAME)
         Next I
 

@@ -81,14 +81,14 @@ Public Class frmEventList
         ' Both tables are walked over indexes 1 to 100. If both report the selected year, rows
         ' from both appear with the same numbers.
         If G_Event(intIdx).DoRetMyYear() = intYYYY Then
-            For intLoop = 1 To 100
+            For intLoop = 1 To GC_EventMax
                 DispEventList_SUB(G_Event(intLoop), intLoop)
             Next
         End If
 
         '' Next year.
         If G_EventNextY(intIdx).DoRetMyYear() = intYYYY Then
-            For intLoop = 1 To 100
+            For intLoop = 1 To GC_EventMax
                 DispEventList_SUB(G_EventNextY(intLoop), intLoop)
             Next
         End If
