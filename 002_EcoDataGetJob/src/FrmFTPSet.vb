@@ -73,7 +73,6 @@ Public Class FrmFTPSet
     ''' </summary>
     Private Function DoGetScreenData() As Integer
 
-        Dim WRK_Int As Integer
 
         ' Val reads only the leading number, and CInt rounds to the nearest integer. For example,
         ' "12ab" gives 12, an empty box gives 0, and "7.6" gives 8. A number past the range is

@@ -286,7 +286,6 @@ Public Class FrmSetLauncherJob
     '######################################
     '#    開くダイヤログ
     '######################################
-    Dim strTitle As String
     Dim strInitDir As String
     Dim strDefFileName As String
     Dim strDefFileExt As String

@@ -95,7 +95,6 @@ Module ModDemandWatch
     Private Sub DoInitALARMOPTIONDefault()
         Dim sFullPath As String
         Dim sSect As String
-        Dim sKey As String
         sFullPath = G_MyPath & "\" & GC_ALMOPTION_INIFILE
         sSect = "ALARMOPTION"
         ' Each key falls back to the current global value, so a missing key keeps the prior
@@ -122,7 +121,6 @@ Module ModDemandWatch
     Private Sub DoInitMailDefault2()
         Dim sFullPath As String
         Dim sSect As String
-        Dim sKey As String
         Dim iNumb As Integer
 
         sFullPath = G_MyPath & "\" & GC_INIFILE
@@ -188,7 +186,6 @@ Module ModDemandWatch
                                       ByVal sDefaultFilter As String) As String
         Dim sReturn As String
         Dim PreDir As String
-        Dim sfDefault As String
         sReturn = ""
         PreDir = KSPGetCurrentDir()
         Dim sfWrite As System.Windows.Forms.SaveFileDialog

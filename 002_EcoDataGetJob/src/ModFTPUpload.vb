@@ -32,7 +32,6 @@ Module ModFTPUpload
     Public Sub DoReadFTPInf()
         Dim sFullPath As String
         Dim sSect As String
-        Dim sKey As String
         sFullPath = G_MyPath & "\" & GC_FTP_INIFILE
         sSect = "FTP"
         G_FTP_HostName = KSPDoGetIniString(sSect, "HOSTNAME", G_FTP_HostName, sFullPath)
@@ -55,7 +54,6 @@ Module ModFTPUpload
     Public Sub DoSaveFTPAutoDoneDate()
         Dim sFullPath As String
         Dim sSect As String
-        Dim sKey As String
         sFullPath = G_MyPath & "\" & GC_FTP_INIFILE
         sSect = "FTP"
         ' Only this key is written. DoSaveFTPInf never writes AUTODONEDATE, so neither save
@@ -66,7 +64,6 @@ Module ModFTPUpload
     Public Sub DoSaveFTPInf()
         Dim sFullPath As String
         Dim sSect As String
-        Dim sKey As String
         sFullPath = G_MyPath & "\" & GC_FTP_INIFILE
         sSect = "FTP"
         Call KSPDoSetIniString(sSect, "HOSTNAME", G_FTP_HostName, sFullPath)
@@ -201,8 +198,6 @@ Module ModFTPUpload
     Private Function DoMakeScriptFile(ByVal sFullPath As String) As Integer
         Dim iRet As Integer
         Dim bAppend As Boolean
-        Dim iLine As Integer
-        Dim sLine As String
         ' An existing script is reused unchanged, so edits to the lines below take effect only
         ' once the file is deleted.
         iRet = KSPFileIsExist(sFullPath)

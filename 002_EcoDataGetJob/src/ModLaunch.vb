@@ -23,7 +23,6 @@ Module ModLaunch
         Dim sKey As String
         Dim sSect As String
         Dim sJob As String
-        Dim sRet As String
         Dim sFullPath As String
         sSect = "DISP"
         sKey = "LISTBOXDISP"
@@ -62,8 +61,6 @@ Module ModLaunch
         Dim fLaunchDir As String = G_MyPath & "\" & C_LAUNCH_INIFILE
         Dim sKey As String
         Dim sSect As String
-        Dim sJob As String
-        Dim sRet As String
         Dim sFullPath As String
         'Clear File
         sSect = "LAUNCH"
@@ -101,9 +98,6 @@ Module ModLaunch
         Dim fLaunchDir As String = G_MyPath & "\" & C_LAUNCH_INIFILE
         Dim sKey As String
         Dim sSect As String
-        Dim sJob As String
-        Dim sRet As String
-        Dim sFullPath As String
         sSect = "DISP"
         sKey = "LISTBOXDISP"
         ' Writes only LISTBOXDISP and leaves the job list as is.

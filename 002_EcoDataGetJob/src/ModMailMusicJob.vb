@@ -43,9 +43,7 @@ Module ModMailMusicJob
     ''' </summary>
     Public Sub DoMailMusicJob(ByVal intJobNo As Integer)
 
-        Dim boolMailOK As Boolean
         Dim boolfileOK As Boolean
-        Dim strJOBName As String
         Dim strMailTo As String
         Dim strKSPFile As String
 
@@ -101,7 +99,6 @@ Module ModMailMusicJob
         Dim strIniFile As String
         Dim co As Integer
         Dim strSec As String
-        Dim strKeyBase As String
         Dim strKey As String
         Dim strValue As String
         Dim intPos As Integer
@@ -154,11 +151,8 @@ Module ModMailMusicJob
         Dim intRet As Integer
         Dim strIniFile As String
         Dim strSec As String
-        Dim strKeyBase As String
         Dim strKey As String
-        Dim strValue, strValue1 As String
-        Dim intPos As Integer
-        Dim intCnt As Integer
+        Dim strValue As String
 
         intRet = -1
         strIniFile = G_MyPath & "\" & C_MAILMUSICJOBINF_FILE

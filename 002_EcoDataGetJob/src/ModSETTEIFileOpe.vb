@@ -37,13 +37,10 @@ Module ModSETTEIFileOpe
     ''' </summary>
     Public Sub DoReadKOKIExistFlag()
 
-        Dim p1 As Integer
         Dim Col As Integer
         Dim Length As Integer
-        Dim KEY As String
         Dim INIFILENAME As String
         Dim Section As String
-        Dim Param As String
         Dim Columns As String
         Dim TmpData As String
 
@@ -83,9 +80,7 @@ Module ModSETTEIFileOpe
         Dim Col As Integer
         Dim INIFILENAME As String
         Dim Section As String
-        Dim Param As String
         Dim Columns As String
-        Dim TmpData As String
 
         INIFILENAME = G_MyPath & "\" & GC_INIFILE
         Section = "BASEINF"
@@ -125,13 +120,10 @@ Module ModSETTEIFileOpe
     ''' </summary>
     Public Sub DoReadONDOKOKIExistFlag()
 
-        Dim p1 As Integer
         Dim Col As Integer
         Dim Length As Integer
-        Dim KEY As String
         Dim INIFILENAME As String
         Dim Section As String
-        Dim Param As String
         Dim Columns As String
         Dim TmpData As String
 
@@ -164,9 +156,7 @@ Module ModSETTEIFileOpe
         Dim Col As Integer
         Dim INIFILENAME As String
         Dim Section As String
-        Dim Param As String
         Dim Columns As String
-        Dim TmpData As String
 
         INIFILENAME = G_MyPath & "\" & GC_INIFILE
         Section = "BASEINF"
@@ -235,7 +225,6 @@ Module ModSETTEIFileOpe
 
 		Dim INIFILENAME As String
 		Dim Section As String
-		Dim Param As String
 		Dim data As Integer
 
 		' Communication settings go to the protocol INI file, not the main settings file.
@@ -276,7 +265,6 @@ Module ModSETTEIFileOpe
 
 		Dim INIFILENAME As String
 		Dim Section As String
-		Dim Param As String
 
 		INIFILENAME = G_MyPath & "\" & GC_PROTOCOL_INIFILE
 		Section = "RS232C"
@@ -293,7 +281,6 @@ Module ModSETTEIFileOpe
 
 		Dim INIFILENAME As String
 		Dim Section As String
-		Dim Param As String
 
 		INIFILENAME = G_MyPath & "\" & GC_PROTOCOL_INIFILE
 		Section = "TCPIP"
@@ -307,7 +294,6 @@ Module ModSETTEIFileOpe
 
 		Dim INIFILENAME As String
 		Dim Section As String
-		Dim Param As String
 
 		INIFILENAME = G_MyPath & "\" & GC_PROTOCOL_INIFILE
 		Section = "SPECIFIEDTIME"
@@ -378,7 +364,6 @@ Module ModSETTEIFileOpe
     Public Sub DoSaveMailSendToInf()
         Dim INIFILENAME As String
         Dim Section As String
-        Dim Param As String
         Dim I As Integer
 
         INIFILENAME = G_MyPath & "\" & GC_INIFILE
@@ -395,8 +380,6 @@ Module ModSETTEIFileOpe
 
         Dim INIFILENAME As String
         Dim Section As String
-        Dim Param As String
-        Dim I As Integer
 
         ' Alarm thresholds live in their own ALARMOPTION.INI file next to the program.
         INIFILENAME = G_MyPath & "\" & "ALARMOPTION.INI"
@@ -420,7 +403,6 @@ Module ModSETTEIFileOpe
     Public Sub DoSaveJUNJOControl()
         Dim INIFILENAME As String
         Dim Section As String
-        Dim Param As String
         Dim I As Integer
 
         INIFILENAME = G_MyPath & "\" & "CONTROL.INI"
@@ -458,7 +440,6 @@ Module ModSETTEIFileOpe
     Public Sub DoSaveKEIHOUControl()
         Dim INIFILENAME As String
         Dim Section As String
-        Dim Param As String
         Dim I As Integer
 
         INIFILENAME = G_MyPath & "\" & "CONTROL.INI"
@@ -494,7 +475,6 @@ Module ModSETTEIFileOpe
 	Public Sub DoSaveKEIHOUControlPercent()
 		Dim INIFILENAME As String
 		Dim Section As String
-		Dim Param As String
 		Dim I As Integer
 
 		INIFILENAME = G_MyPath & "\" & "CONTROL.INI"
@@ -528,7 +508,6 @@ Module ModSETTEIFileOpe
 	Public Sub DoSaveKUUCHOUKIControl()
         Dim INIFILENAME As String
         Dim Section As String
-        Dim Param As String
         Dim I As Integer
 
         INIFILENAME = G_MyPath & "\" & "CONTROL.INI"
@@ -564,7 +543,6 @@ Module ModSETTEIFileOpe
     Public Sub DoSaveKISETUTAI()
         Dim INIFILENAME As String
         Dim Section As String
-        Dim Param As String
         Dim I As Integer
 
         INIFILENAME = G_MyPath & "\" & "CONTROL.INI"
@@ -580,7 +558,6 @@ Module ModSETTEIFileOpe
     Public Sub DoReadKISETUTAI()
         Dim INIFILENAME As String
         Dim Section As String
-        Dim Param As String
         Dim I As Integer
 
         INIFILENAME = G_MyPath & "\" & "CONTROL.INI"
@@ -600,7 +577,6 @@ Module ModSETTEIFileOpe
     Public Sub DoSaveKISETUBETUJIKANTAI()
         Dim INIFILENAME As String
         Dim Section As String
-        Dim Param As String
         Dim I As Integer
 
         INIFILENAME = G_MyPath & "\" & "CONTROL.INI"
@@ -614,7 +590,6 @@ Module ModSETTEIFileOpe
 	Public Sub DoReadKISETUBETUJIKANTAI()
 		Dim INIFILENAME As String
 		Dim Section As String
-		Dim Param As String
 		Dim I As Integer
 
 		INIFILENAME = G_MyPath & "\" & "CONTROL.INI"
@@ -642,7 +617,6 @@ Module ModSETTEIFileOpe
     Public Sub DoSaveKISETUBETUControl()
         Dim INIFILENAME As String
         Dim Section As String
-        Dim Param As String
         Dim I As Integer
 
         INIFILENAME = G_MyPath & "\" & "CONTROL.INI"
@@ -680,7 +654,6 @@ Module ModSETTEIFileOpe
     Public Sub DoSaveKOKISet()
         Dim INIFILENAME As String
         Dim Section As String
-        Dim Param As String
         Dim I As Integer
 
         INIFILENAME = G_MyPath & "\" & "CONTROL.INI"
@@ -695,7 +668,6 @@ Module ModSETTEIFileOpe
 	Public Sub DoReadKOKISet()
 		Dim INIFILENAME As String
 		Dim Section As String
-		Dim Param As String
 		Dim I As Integer
 
 		INIFILENAME = G_MyPath & "\" & "CONTROL.INI"
