@@ -72,7 +72,7 @@ Module ModOsirase
     Function DoGetEventNoForNewReg() As Integer
 
         Dim iForNewReg As Integer = -1
-        Dim iBai As Integer = 101
+        Dim iEventNo As Integer = 101
         Dim i As Integer
 
         For i = GC_EventMax To 1 Step -1
@@ -80,9 +80,9 @@ Module ModOsirase
             If G_Event(i).intNo < 1 Or G_Event(i).intSENTFLAG < 1 Then
                 Continue For
             End If
-            iBai = i + 1
-            If iBai <= GC_EventMax Then
-                Return iBai
+            iEventNo = i + 1
+            If iEventNo <= GC_EventMax Then
+                Return iEventNo
             End If
             Exit For
         Next
@@ -90,8 +90,8 @@ Module ModOsirase
         For i = 1 To GC_EventMax
 
             If G_Event(i).intNo < 1 Or G_Event(i).intSENTFLAG < 1 Then
-                iBai = i
-                Return iBai
+                iEventNo = i
+                Return iEventNo
             End If
 
         Next

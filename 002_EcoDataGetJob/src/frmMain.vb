@@ -201,7 +201,6 @@ Public Class frmMain
     Private Sub frmMain_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, lblDate.MouseMove, lblTime.MouseMove
         'マウスの左ボタンが押されている時のみ移動
         If e.Button = System.Windows.Forms.MouseButtons.Left Then
-            Dim r As Rectangle = System.Windows.Forms.Screen.PrimaryScreen.Bounds
             'マウスが動いた相対距離だけ移動
             Me.Left = Me.Left + e.X - Form_X
             Me.Top = Me.Top + e.Y - Form_Y
@@ -285,7 +284,7 @@ Public Class frmMain
             Exit Sub
         End If
 
-        subBaseTerropInfSetting()
+        subBaseTeropInfSetting()
     End Sub
 
     Private Sub メール送信音声ジョブ登録ToolStripMenuItem_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles メール送信音声ジョブ登録ToolStripMenuItem.Click
@@ -871,11 +870,11 @@ Public Class frmMain
             Dim iNowYYYY As Integer, iNowMM As Integer, iNowDD As Integer, iNowHH As Integer
             Dim iNowMin As Integer
 
-            iNowYYYY = CType(Val(sNowTime.Substring(0, 4)), Integer)
-            iNowMM = CType(Val(sNowTime.Substring(4, 2)), Integer)
-            iNowDD = CType(Val(sNowTime.Substring(6, 2)), Integer)
-            iNowHH = CType(Val(sNowTime.Substring(8, 2)), Integer)
-            iNowMin = CType(Val(sNowTime.Substring(10, 2)), Integer)
+            iNowYYYY = Val(sNowTime.Substring(0, 4))
+            iNowMM = Val(sNowTime.Substring(4, 2))
+            iNowDD = Val(sNowTime.Substring(6, 2))
+            iNowHH = Val(sNowTime.Substring(8, 2))
+            iNowMin = Val(sNowTime.Substring(10, 2))
 
             ' When the day changes, the stored date moves on and the event info is read again
             ' before checking events.
@@ -1051,7 +1050,7 @@ Public Class frmMain
         Setting.Dispose()
     End Sub
 
-    Private Sub subBaseTerropInfSetting()
+    Private Sub subBaseTeropInfSetting()
         '情報バナー基本設定
         Dim Setting As FrmTelopBaseInf
         Setting = New FrmTelopBaseInf()
