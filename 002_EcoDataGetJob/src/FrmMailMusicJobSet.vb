@@ -129,11 +129,11 @@ NEXT_LOOP:
 
 
         ' 取得したオブジェクトがファイルパスならば 
-        If System.IO.File.Exists(fileName(0).ToString()) = True Then
+        If System.IO.File.Exists(fileName(0)) = True Then
 
 
             ' テキストボックスに表示する 
-            Me.txtWavFile.Text = fileName(0).ToString
+            Me.txtWavFile.Text = fileName(0)
 
         End If
 

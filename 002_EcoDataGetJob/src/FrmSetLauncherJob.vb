@@ -145,8 +145,8 @@ Public Class FrmSetLauncherJob
     FileNames = e.Data.GetData(DataFormats.FileDrop, False)
 
     'CHECK FILE EXISTENCE
-    If File.Exists(FileNames(0).ToString) Then
-      txtJob.Text = KSPMakeFullpath_ForCheckInput(FileNames(0).ToString)
+    If File.Exists(FileNames(0)) Then
+      txtJob.Text = KSPMakeFullpath_ForCheckInput(FileNames(0))
     End If
 
 

@@ -93,10 +93,10 @@ Public Class FrmSetMenuJob
         Dim fileName() As String = CType(e.Data.GetData(DataFormats.FileDrop, False), String())  'ファイル名取得　fileName(0)!
 
         'ファイルかどうかのチェック
-        If System.IO.File.Exists(fileName(0).ToString) Then
+        If System.IO.File.Exists(fileName(0)) Then
             ' File.Exists is false for folders, so dropping a folder leaves the text unchanged.
             ' MaxLength limits typing only, so a set path may be longer than 12 characters.
-            txtJob.Text = KSPMakeFullpath_ForCheckInput(fileName(0).ToString)
+            txtJob.Text = KSPMakeFullpath_ForCheckInput(fileName(0))
         End If
     End Sub
 

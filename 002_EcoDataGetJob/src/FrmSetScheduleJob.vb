@@ -171,8 +171,8 @@ Public Class FrmSetScheduleJob
           CType(e.Data.GetData(DataFormats.FileDrop, False), String())
 
         ' Only the first dropped file is used, and only if it exists on disk.
-        If File.Exists(fileName(0).ToString) Then
-            cmbJob.Text = KSPBAS1.KSPMakeFullpath_ForCheckInput(fileName(0).ToString)
+        If File.Exists(fileName(0)) Then
+            cmbJob.Text = KSPBAS1.KSPMakeFullpath_ForCheckInput(fileName(0))
         End If
     End Sub
 

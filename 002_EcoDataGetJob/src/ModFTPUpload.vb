@@ -153,7 +153,7 @@ Module ModFTPUpload
                                 ) As Integer
         'アップロードするファイルのパス
         Dim iRet As Integer
-        Dim sMsg As String = "C:\test.txt"
+        Dim sLocalFile As String = "C:\test.txt"
         'アップロード先のURI
         Dim uri As New Uri("ftp://localhost/test.txt")
         Dim req As System.Net.FtpWebRequest
@@ -172,7 +172,7 @@ Module ModFTPUpload
 
         Using reqStream As System.IO.Stream = req.GetRequestStream()
             'アップロードするファイルを開く
-            Using fs As New System.IO.FileStream(sMsg,
+            Using fs As New System.IO.FileStream(sLocalFile,
                 System.IO.FileMode.Open, System.IO.FileAccess.Read)
                 Dim buffer(1023) As Byte
                 While True

@@ -187,7 +187,7 @@ Module ModNewsCommerce
 
         sSection = "COMMERCE"
 
-        For i = 1 To GC_MaxNews
+        For i = 1 To GC_MaxCommerce
             sKey = "C" & i.ToString("000")
             G_Commerce(i) = KSPDoGetIniString(sSection, sKey, "", sFileName)
         Next i

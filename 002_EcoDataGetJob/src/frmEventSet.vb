@@ -13,8 +13,8 @@ Public Class frmEventSet
             DataFormats.FileDrop, False), String())
         ' Only the first dropped item is used, and only if it is an existing file; a dropped
         ' folder leaves the text unchanged.
-        If System.IO.File.Exists(fileNames(0).ToString) = True Then
-            txtJob.Text = fileNames(0).ToString
+        If System.IO.File.Exists(fileNames(0)) = True Then
+            txtJob.Text = fileNames(0)
             txtJob.Text = KSPMakeFullpath_ForCheckInput(txtJob.Text.Trim)
         End If
     End Sub
